@@ -1,0 +1,160 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports System.Net
+Imports System.Net.Sockets
+Partial Public Class frmFullParameters
+	Inherits System.Windows.Forms.Form
+
+    'UDP
+
+	Public Delegate Sub LineReceivedEventHandler(ByVal Data As String)
+	Public Delegate Sub show_rx_data_Delegate(ByVal data As String)
+	Public Delegate Sub update_user_controls_Delegate()
+	
+	Private Sub CmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSend.Click
+		
+		Dim tempstr2 As String
+		
+		Dim txbuff As String
+		Dim recievedok As Boolean
+		
+		' Disabled first so a second click cannot re-enter this handler while the DoEvents loops
+		' below run.
+		CmdSend.Enabled = False
+		txbuff = txtSend.Text
+		
+		If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
+			
+			frmSam.SamSerialPort.Write(txbuff & vbCr)
+			
+			' Nothing here counts this down, so the loop ends only when another routine zeroes it
+			' or an OK line arrives. Going by the 150 = 15 seconds note below, 50 is about 5
+			' seconds.
+			timer100ms = 50
+			UARTInbuff = ""
+			recievedok = False
+			Do While recievedok = False And timer100ms <> 0
+				System.Windows.Forms.Application.DoEvents()
+				If InStr(UARTInbuff, vbLf) <> 0 Then
+					' Takes text up to and including the first LF and keeps the rest for the next
+					' pass. For example, "OK\r\nX" gives "OK\r\n" and leaves "X".
+					tempstr2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+					UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
+					
+					' Only the first two characters are compared, ignoring case, so "ok" or
+					' "OK,123" also count.
+					If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+						
+						recievedok = True
+					End If
+				End If
+			Loop 
+			
+		End If
+		
+		If RadioButtonUDP.Checked = True Then
+			
+			If Not IPAddress.TryParse(TxtSam_IP.Text, Nothing) Then
+				TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
+				
+			End If
+			If Len(TxtSam_IP.Text) < 7 Then
+				MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation)
+				CmdSend.Enabled = True
+				Exit Sub
+			End If
+			
+			Dim Sendbytes As Byte()
+			Sendbytes = System.Text.Encoding.ASCII.GetBytes(txbuff & vbCr)
+			
+			'UDP
+			RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
+			' The receive is posted before SendTo so a read is already waiting when the reply
+			' comes.
+			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			UDPSocket.SendTo(Sendbytes, 0, Sendbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
+			
+			timer100ms = 50
+			PSDInbuff = ""
+			recievedok = False
+			Do While recievedok = False And timer100ms <> 0
+				System.Windows.Forms.Application.DoEvents()
+				If InStr(PSDInbuff, vbLf) <> 0 Then
+					tempstr2 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+					PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
+					
+					If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+						
+						recievedok = True
+					End If
+				End If
+			Loop 
+			
+		End If 'RadioButtonUDP.Checked = True Then
+		
+		If RadioButtonTCP.Checked = True Then
+			If TCPClientSocket.Connected = True Then
+				Dim Sendbytes As Byte()
+				' TCP ends the command with CRLF, while serial and UDP use CR only.
+				Sendbytes = System.Text.Encoding.ASCII.GetBytes(txbuff & vbCrLf)
+				
+				TCPClientSocket.Send(Sendbytes, 0, Sendbytes.Length, SocketFlags.None)
+				
+				timer100ms = 50
+				PSDInbuff = ""
+				recievedok = False
+				Do While recievedok = False And timer100ms <> 0
+					System.Windows.Forms.Application.DoEvents()
+					
+					If InStr(PSDInbuff, vbLf) <> 0 Then
+						tempstr2 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+						PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
+						
+						If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+							
+							recievedok = True
+						End If
+					End If
+				Loop 
+			Else
+				MsgBox("TCP is not connected", MsgBoxStyle.Exclamation)
+			End If
+		End If
+		
+		If RadioButtonSMS.Checked = True Then
+			
+			' Text mode, with incoming messages passed straight to the port, is what makes the
+			' "+CMT:" lines below arrive.
+			frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCrLf)
+			
+			delay1(1)
+			
+			If send_sms(txbuff, TxtSam_Phoneno.Text) = True Then
+				timer100ms = 150 '15 seconds timeout
+				
+				UARTInbuff = ""
+				
+				' Waits for any incoming message header or for the timeout. There is no OK check
+				' here.
+				Do While timer100ms <> 0
+					System.Windows.Forms.Application.DoEvents()
+					
+					If InStr(UARTInbuff, vbLf) <> 0 Then
+						tempstr2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+						UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
+						
+						If StrComp(Mid(tempstr2, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then
+							
+							timer100ms = 0
+						End If
+					End If
+				Loop 
+				
+			End If
+			
+		End If
+		
+		CmdSend.Enabled = True
+	End Sub
+End Class
