@@ -1756,6 +1756,12 @@ Public Class frmDota
 
     End Sub
     ''' <summary>
+    ''' Login failure trace, written to the debug output.
+    ''' </summary>
+    Private Sub DebugMsg(ByVal msg As String)
+        Debug.WriteLine(msg)
+    End Sub
+    ''' <summary>
     ''' Sends the command with CR LF and reads PSDInbuff one line at a time for up to 10 s. A line
     ''' starting with response returns the rest up to CR, so "$LOGIN: 12345,67890" gives
     ''' "12345,67890". A line starting with OK ends the wait and returns an empty string. Other

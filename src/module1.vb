@@ -126,8 +126,8 @@ Module module1
     End Function
     Public Sub delay1(ByRef interval As Int16)
         Dim StartingTime As ULong
-        StartingTime = Timer + interval
-        Do While StartingTime > Timer
+        StartingTime = DateAndTime.Timer + interval
+        Do While StartingTime > DateAndTime.Timer
             Application.DoEvents()
         Loop
     End Sub

@@ -1,0 +1,50 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: pump the message loop, and answer the message boxes a job shows.
+''' </summary>
+Module Helpers
+    Public Const KEY As String = "HKEY_CURRENT_USER\Software\SAMTerminal"
+
+    Public ReadOnly Property Forms As Global.SAMTERMINAL.My.MyProject.MyForms
+        Get
+            Return Global.SAMTERMINAL.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs the message loop until cond holds or ms pass; returns cond.</summary>
+    Public Function WaitFor(cond As Func(Of Boolean), Optional ms As Integer = 10000) As Boolean
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        Do Until cond() OrElse sw.ElapsedMilliseconds > ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+        Return cond()
+    End Function
+
+    Public Sub Pump(ms As Integer)
+        WaitFor(Function() False, ms)
+    End Sub
+
+    ''' <summary>
+    ''' Closes every message box that opens while it is alive and keeps their captions.
+    ''' </summary>
+    Public Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of String)
+        Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
+
+        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    Seen.Add(f.Text)
+                    f.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tick.Dispose()
+        End Sub
+    End Class
+End Module
