@@ -5,6 +5,20 @@
 ''' </summary>
 Module Helpers
     Public Const KEY As String = "HKEY_CURRENT_USER\Software\SAMTerminal"
+    ' The stand-ins that stubs/env.sh starts: unit 2 (EC21, LTE, no login) and unit 3 (HE910-EUD,
+    ' WCDMA, login admin/secret) have serial lines; unit 4 (EC21, WCDMA) has none.
+    Public Const SERIAL2 As String = "/tmp/samterm/ttyUNIT2"
+    Public Const SERIAL3 As String = "/tmp/samterm/ttyUNIT3"
+
+    ''' <summary>Shows the main window with its serial port open on the given line.</summary>
+    Public Function OpenMain(port As String) As Global.SAMTERMINAL.frmSam
+        Dim sam = Forms.frmSam
+        sam.Show()
+        sam.TxtPort.Text = port
+        sam.CmdOpen.PerformClick()
+        Assert.True(sam.SamSerialPort.IsOpen, "serial port " & port)
+        Return sam
+    End Function
 
     Public ReadOnly Property Forms As Global.SAMTERMINAL.My.MyProject.MyForms
         Get
