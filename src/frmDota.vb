@@ -722,7 +722,7 @@ Public Class frmDota
             ' ret is set from the remaining byte count.
             If (lenfile - Loc(filenum)) > lenxmit Then
             Else 'only sending partial
-                ret = CInt(lenfile - Loc(filenum) + 1)
+                ret = CInt(lenfile - Loc(filenum))
             End If
 
             temp = Space(ret)
@@ -948,7 +948,7 @@ Public Class frmDota
                 ' A $ACK: reply is accepted only when the number parsed from it equals blockno.
                 ' Any other value zeroes Timer2 so the same frame is resent straight away.
                 If (InStr(PSDInbuff, "$ACK: ") <> 0) Then
-                    If (CInt(Mid$(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + 1)) = blockno) Then
+                    If (CInt(Mid$(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
                         flag = True
                     Else
                         Timer2.Tag = 0
@@ -969,7 +969,7 @@ Public Class frmDota
                 End If
 
                 If (InStr(UARTInbuff, "$ACK: ") <> 0) Then
-                    If (CInt(Mid$(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + 1)) = blockno) Then
+                    If (CInt(Mid$(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
                         flag = True
                     Else
                         Timer2.Tag = 0

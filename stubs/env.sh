@@ -26,7 +26,7 @@ enter_netns() {
 # $SAMTTY/ttyUNIT<n> (a pty that socat joins to the stand-in, made again after each close).
 unit() {
   local ip=$1 serial=$2; shift 2
-  mono stubs/SamUnit/bin/Debug/net48/SamUnit.exe --ip "$ip" --serial "$serial" "$@" > "$SAMTTY/unit-$ip.log" 2>&1 &
+  mono stubs/SamUnit/bin/Debug/net48/SamUnit.exe --ip "$ip" --serial "$serial" --image "$SAMTTY/unit-$ip.bin" "$@" > "$SAMTTY/unit-$ip.log" 2>&1 &
   UNIT_PIDS="${UNIT_PIDS:-} $!"
   if [ "$serial" != 0 ]; then
     (until [ -e "$SAMTTY/.stop" ]; do

@@ -48,13 +48,18 @@ Module Helpers
         Public ReadOnly Seen As New List(Of String)
         Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
 
+        ''' <summary>Runs on each tick, for a test to act while a click is still running.</summary>
+        Public OnTick As Action
+
         Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If f.GetType().Name.Contains("MessageBox") Then
-                    Seen.Add(f.Text)
+                    Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Seen.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                     f.Close()
                 End If
             Next
+            If OnTick IsNot Nothing Then OnTick()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -10,7 +10,8 @@
 '    unit's remote AT command mode, +++ and ATH end it, and AT+CMGS sends an SMS whose answer comes
 '    back as a +CMT: message.
 ' Options: --imei, --model (HE910-EUD, ME910C1-AU, LE910C1-AP, EC21, BG96), --radio (LTE, WCDMA,
-' GSM), --operator, --user and --password (login on), --version.
+' GSM), --operator, --user and --password (login on), --version, --image (file that receives each
+' installed firmware image).
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
@@ -293,10 +294,11 @@ Public Class Session
             Case u.StartsWith("AT$PROGRAMDATA=")
                 Return ""
             Case u = "AT$INSTALLDOWNLOAD"
-                If Unit.DownloadLength < 0 OrElse Unit.Download.Length < Unit.DownloadLength Then Return "$CAN" & vbCrLf
-                Dim image As String = Unit.Download.ToString(0, CInt(Unit.DownloadLength))
+                If Unit.DownloadLength < 0 OrElse Unit.Download.Length <> Unit.DownloadLength Then Return "$CAN" & vbCrLf
+                Dim image As String = Unit.Download.ToString()
                 Unit.Version = NextVersion(Unit.Version)
-                Console.WriteLine("installed " & image.Length & " bytes, CRC " & Hex(CRC16A(image)) & ", version " & Unit.Version)
+                Console.WriteLine("installed " & image.Length & " bytes, version " & Unit.Version)
+                If Opt.ContainsKey("image") Then IO.File.WriteAllBytes(Opt("image"), Latin1.GetBytes(image))
                 Unit.DownloadLength = -1
                 Return "$INSTALLED DOWNLOAD" & vbCrLf
         End Select
