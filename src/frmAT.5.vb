@@ -437,7 +437,7 @@ OnError:
                                         stemp = Mid$(UARTInbuff, 1, InStr(UARTInbuff, vbLf, CompareMethod.Binary))
                                         UARTInbuff = Mid$(UARTInbuff, InStr(UARTInbuff, vbLf, CompareMethod.Binary) + 1)
 
-                                        If StrComp(Mid$(stemp, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
+                                        If StrComp(Mid$(stemp, 9, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                                             s = True
                                         End If
                                     End If

@@ -24,6 +24,7 @@ Partial Class frmSam
         Me.TxtPort = New System.Windows.Forms.TextBox()
         Me.CmdOpen = New System.Windows.Forms.Button()
         Me.CmdClose = New System.Windows.Forms.Button()
+        Me.CmdAT = New System.Windows.Forms.Button()
         Me.CmdDota = New System.Windows.Forms.Button()
         Me.CmdSetup = New System.Windows.Forms.Button()
         Me.TxtTerm = New System.Windows.Forms.TextBox()
@@ -65,9 +66,17 @@ Partial Class frmSam
         Me.CmdClose.TabIndex = 2
         Me.CmdClose.Text = "Close"
         '
+        'CmdAT
+        '
+        Me.CmdAT.Location = New System.Drawing.Point(12, 42)
+        Me.CmdAT.Name = "CmdAT"
+        Me.CmdAT.Size = New System.Drawing.Size(110, 23)
+        Me.CmdAT.TabIndex = 3
+        Me.CmdAT.Text = "AT Command"
+        '
         'CmdDota
         '
-        Me.CmdDota.Location = New System.Drawing.Point(12, 42)
+        Me.CmdDota.Location = New System.Drawing.Point(128, 42)
         Me.CmdDota.Name = "CmdDota"
         Me.CmdDota.Size = New System.Drawing.Size(110, 23)
         Me.CmdDota.TabIndex = 4
@@ -75,7 +84,7 @@ Partial Class frmSam
         '
         'CmdSetup
         '
-        Me.CmdSetup.Location = New System.Drawing.Point(128, 42)
+        Me.CmdSetup.Location = New System.Drawing.Point(244, 42)
         Me.CmdSetup.Name = "CmdSetup"
         Me.CmdSetup.Size = New System.Drawing.Size(110, 23)
         Me.CmdSetup.TabIndex = 7
@@ -97,6 +106,7 @@ Partial Class frmSam
         Me.Controls.Add(Me.TxtTerm)
         Me.Controls.Add(Me.CmdSetup)
         Me.Controls.Add(Me.CmdDota)
+        Me.Controls.Add(Me.CmdAT)
         Me.Controls.Add(Me.CmdClose)
         Me.Controls.Add(Me.CmdOpen)
         Me.Controls.Add(Me.TxtPort)
@@ -114,6 +124,7 @@ Partial Class frmSam
     Friend WithEvents TxtPort As System.Windows.Forms.TextBox
     Friend WithEvents CmdOpen As System.Windows.Forms.Button
     Friend WithEvents CmdClose As System.Windows.Forms.Button
+    Friend WithEvents CmdAT As System.Windows.Forms.Button
     Friend WithEvents CmdDota As System.Windows.Forms.Button
     Friend WithEvents CmdSetup As System.Windows.Forms.Button
     Friend WithEvents TxtTerm As System.Windows.Forms.TextBox

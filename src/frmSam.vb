@@ -69,6 +69,10 @@ Public Class frmSam
         End Try
     End Sub
 
+    Private Sub CmdAT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAT.Click
+        frmAT.Show()
+    End Sub
+
     Private Sub CmdDota_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDota.Click
         frmDota.Show()
     End Sub

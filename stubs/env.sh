@@ -22,32 +22,33 @@ enter_netns() {
   ip link set lo up
 }
 
-# unit ADDRESS SERIALPORT OPTIONS...: one stand-in; with SERIALPORT, its serial line is
-# $SAMTTY/ttyUNIT<n> (a pty that socat joins to the stand-in, made again after each close).
+# unit ADDRESS SERIALPORT OPTIONS...: one stand-in; with SERIALPORT, its serial line is the pty
+# $SAMTTY/ttyUNIT<n>, which socat joins to the stand-in. A process that holds the pty open (and
+# reads nothing) keeps the line up while the program closes and opens its port, like a cable.
 unit() {
   local ip=$1 serial=$2; shift 2
+  local tty="$SAMTTY/ttyUNIT${ip##*.}"
   mono stubs/SamUnit/bin/Debug/net48/SamUnit.exe --ip "$ip" --serial "$serial" --image "$SAMTTY/unit-$ip.bin" "$@" > "$SAMTTY/unit-$ip.log" 2>&1 &
   UNIT_PIDS="${UNIT_PIDS:-} $!"
   if [ "$serial" != 0 ]; then
-    (until [ -e "$SAMTTY/.stop" ]; do
-       socat PTY,link="$SAMTTY/ttyUNIT${ip##*.}",raw,echo=0,wait-slave TCP:127.0.0.1:"$serial",retry=50,interval=0.1 2>/dev/null
-       sleep 0.1
-     done) >/dev/null 2>&1 &
+    rm -f "$tty"
+    socat PTY,link="$tty",raw,echo=0 TCP:127.0.0.1:"$serial",retry=100,interval=0.1 >/dev/null 2>&1 &
+    UNIT_PIDS="$UNIT_PIDS $!"
+    for i in $(seq 100); do [ -e "$tty" ] && break; sleep 0.1; done
+    sleep infinity < "$tty" &
     UNIT_PIDS="$UNIT_PIDS $!"
   fi
 }
 
 start_units() {
-  mkdir -p "$SAMTTY"; rm -f "$SAMTTY/.stop"
+  mkdir -p "$SAMTTY"
   unit 127.0.0.2 7002 --model EC21 --radio LTE --imei 356938035643802
   unit 127.0.0.3 7003 --model HE910-EUD --radio WCDMA --imei 356938035643803 --user admin --password secret
-  unit 127.0.0.4 0 --model EC21 --radio WCDMA --imei 356938035643804
-  for i in $(seq 50); do [ -e "$SAMTTY/ttyUNIT2" ] && [ -e "$SAMTTY/ttyUNIT3" ] && break; sleep 0.2; done
+  unit 127.0.0.4 0 --model EC21 --radio WCDMA --imei 356938035643804 --reg 5
 }
 
 stop_units() {
-  touch "$SAMTTY/.stop"
-  for pid in $UNIT_PIDS; do pkill -P "$pid" 2>/dev/null || true; kill "$pid" 2>/dev/null || true; done
+  for pid in $UNIT_PIDS; do kill "$pid" 2>/dev/null || true; done
   true
 }
 

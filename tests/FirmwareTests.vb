@@ -3,6 +3,10 @@ Imports System.Reflection
 
 ''' <summary>Firmware update (frmDota) against the unit stand-ins, which check every frame.</summary>
 Public Class FirmwareTests
+
+    Public Sub New()
+        CloseAll()
+    End Sub
     Private Const FIRMWARE As String = "/tmp/samterm/fwtest.bin"
 
     ''' <summary>A valid image (stack pointer, reset vector) holding every byte value.</summary>
@@ -112,6 +116,7 @@ Public Class FirmwareTests
         Assert.Equal({"Update successful"}, Update(dota, "127.0.0.3"))
         Assert.Equal(image, Installed("127.0.0.3"))
         dota.Close()
+        LogOut(sam)
         sam.Close()
     End Sub
 

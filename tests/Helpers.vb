@@ -10,6 +10,14 @@ Module Helpers
     Public Const SERIAL2 As String = "/tmp/samterm/ttyUNIT2"
     Public Const SERIAL3 As String = "/tmp/samterm/ttyUNIT3"
 
+    ''' <summary>
+    ''' Resets unit 3 over its serial line, which logs that line out again (the line, like a
+    ''' cable, stays up while the program closes and opens its port).
+    ''' </summary>
+    Public Sub LogOut(sam As Global.SAMTERMINAL.frmSam)
+        sam.ask_string1("AT$RESET", "$RESET")
+    End Sub
+
     ''' <summary>Shows the main window with its serial port open on the given line.</summary>
     Public Function OpenMain(port As String) As Global.SAMTERMINAL.frmSam
         Dim sam = Forms.frmSam
@@ -35,6 +43,21 @@ Module Helpers
         Loop
         Return cond()
     End Function
+
+    ''' <summary>
+    ''' Closes every window a test before may have left open (an assertion that failed) and sets
+    ''' the command ports back.
+    ''' </summary>
+    Public Sub CloseAll()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+        ' A new registry, and the command ports as the start reads them from it.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\SAMTerminal", False)
+        Global.SAMTERMINAL.module1.SamRTCPCmdPort = 11111
+        Global.SAMTERMINAL.module1.SamRUDPCmdPort = 22222
+        Global.SAMTERMINAL.module1.SamLUDPCmdPort = 22222
+    End Sub
 
     Public Sub Pump(ms As Integer)
         WaitFor(Function() False, ms)

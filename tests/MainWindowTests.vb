@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Public Class MainWindowTests
 
     Public Sub New()
-        Registry.CurrentUser.DeleteSubKeyTree("Software\SAMTerminal", False)
+        CloseAll()
     End Sub
 
     <Fact>

@@ -1,6 +1,10 @@
 ''' <summary>The main window's serial terminal and the login, against the unit stand-ins.</summary>
 Public Class UnitLinkTests
 
+    Public Sub New()
+        CloseAll()
+    End Sub
+
     <Fact>
     Public Sub SerialTerminal_AskString1AndAskString2ThroughThePty()
         Dim sam = OpenMain(SERIAL3)
@@ -9,6 +13,7 @@ Public Class UnitLinkTests
         Assert.Contains("$LOGIN: SUCCESSFUL", sam.TxtTerm.Text)
         Assert.Contains("356938035643803", Global.SAMTERMINAL.module1.UARTInbuff & sam.TxtTerm.Text)
         Assert.Equal("FAILED", sam.ask_string1("AT$LOGIN=2,admin,wrong", "$LOGIN: "))
+        LogOut(sam)
         sam.Close()
     End Sub
 
@@ -35,6 +40,7 @@ Public Class UnitLinkTests
         Assert.False(dota.CmdLogIn.Enabled)
         Assert.True(WaitFor(Function() sam.TxtTerm.Text.Contains("$LOGIN: SUCCESSFUL")))
         dota.Close()
+        LogOut(sam)
         sam.Close()
     End Sub
 End Class

@@ -10,7 +10,7 @@
 '    unit's remote AT command mode, +++ and ATH end it, and AT+CMGS sends an SMS whose answer comes
 '    back as a +CMT: message.
 ' Options: --imei, --model (HE910-EUD, ME910C1-AU, LE910C1-AP, EC21, BG96), --radio (LTE, WCDMA,
-' GSM), --operator, --user and --password (login on), --version, --image (file that receives each
+' GSM), --operator, --reg (+CREG state), --user and --password (login on), --version, --image (file that receives each
 ' installed firmware image).
 Imports System.Net
 Imports System.Net.Sockets
@@ -22,7 +22,7 @@ Public Module SamUnit
     Public Opt As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
         {"ip", "127.0.0.1"}, {"tcp", "11111"}, {"udp", "22222"}, {"serial", "0"},
         {"imei", "356938035643809"}, {"model", "EC21"}, {"radio", "LTE"}, {"operator", "Telstra"},
-        {"user", ""}, {"password", ""}, {"version", "SAM4Q V1.00"}}
+        {"user", ""}, {"password", ""}, {"version", "SAM4Q V1.00"}, {"reg", "1"}}
     Public ReadOnly Unit As New UnitState
     Public ReadOnly Gate As New Object
 
@@ -249,7 +249,7 @@ Public Class Session
             Case u = "AT+CSQ"
                 Return "+CSQ: " & ((Rssi() + 113) \ 2) & ",0" & OK
             Case u = "AT+CREG?"
-                Return "+CREG: 0,1" & OK
+                Return "+CREG: 0," & Opt("reg") & OK
             Case u = "AT+COPS?"
                 Return "+COPS: 0,0,""" & Opt("operator") & """," & If(Radio() = "LTE", 7, If(Radio() = "WCDMA", 2, 0)) & OK
             Case u = "AT#MONI=0;#MONI"
