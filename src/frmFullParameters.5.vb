@@ -52,7 +52,7 @@ Partial Public Class frmFullParameters
                 Exit Sub
             End If
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
@@ -69,7 +69,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 
@@ -176,7 +176,7 @@ Partial Public Class frmFullParameters
 
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             ' Parses the text already checked, and resolved if needed, in the first step.
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
@@ -192,7 +192,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 
@@ -269,7 +269,7 @@ Partial Public Class frmFullParameters
         End If
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
@@ -284,7 +284,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 
@@ -377,7 +377,7 @@ Partial Public Class frmFullParameters
 
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
@@ -392,7 +392,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 
@@ -491,7 +491,7 @@ Partial Public Class frmFullParameters
 
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
@@ -506,7 +506,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 
@@ -581,7 +581,7 @@ Partial Public Class frmFullParameters
 
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
@@ -596,7 +596,7 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
                 TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
 

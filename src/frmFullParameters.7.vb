@@ -405,7 +405,7 @@ Partial Public Class frmFullParameters
     ''' <summary>
     ''' Sends each typed key straight to the serial port.
     ''' </summary>
-    Private Sub TxtTerm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtTerm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTerm.KeyPress
 
         ' When the port is closed, the key is left alone and the text box takes it as normal
         ' input.

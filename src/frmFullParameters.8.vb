@@ -68,15 +68,15 @@ Partial Public Class frmFullParameters
                     End If
                 End If
             Else
-                MsgBox("TCP is not connected", MsgBoxStyle.Exclamation, App_name)
+                MsgBox("TCP is not connected", MsgBoxStyle.Exclamation, APP)
             End If
         End If
         '========================================================================UDP
         If RadioButtonUDP.Checked = True Then
 
-            If Resolve_IPAddress(TxtSam_IP.Text) = False Then TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
+            If IsAddressValid(TxtSam_IP.Text) = False Then TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
             If Len(TxtSam_IP.Text) < 7 Then
-                MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation, App_name)
+                MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation, APP)
                 CmdLogIn.Enabled = True
                 Exit Sub
             End If
@@ -313,15 +313,15 @@ Partial Public Class frmFullParameters
                     End If
                 End If
             Else
-                MsgBox("TCP is not connected", MsgBoxStyle.Exclamation, App_name)
+                MsgBox("TCP is not connected", MsgBoxStyle.Exclamation, APP)
             End If
         End If
         '========================================================================UDP
         If RadioButtonUDP.Checked = True Then
 
-            If Resolve_IPAddress(TxtSam_IP.Text) = False Then TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
+            If IsAddressValid(TxtSam_IP.Text) = False Then TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
             If Len(TxtSam_IP.Text) < 7 Then
-                MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation, App_name)
+                MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation, APP)
                 Exit Sub
             End If
             RXstring = askudp_string1(loginvar5, "$LOGIN: ")

@@ -52,10 +52,10 @@ Partial Public Class frmFullParameters
     Dim PSDClonebuff As String
 
     ''' <summary>
-    ''' Declared without a size, so it stays Nothing until an array is assigned. A read into it
-    ''' before that fails.
+    ''' The array bound makes READ_BUFFER_SIZE + 1 bytes, and the receives request at most
+    ''' READ_BUFFER_SIZE.
     ''' </summary>
-    Dim readBuffer() As Byte        'Receive buffer
+    Dim readBuffer(READ_BUFFER_SIZE) As Byte        'Receive buffer
 
     'Client UDP and TCP Sockets
     Dim UDPSocket As System.Net.Sockets.Socket

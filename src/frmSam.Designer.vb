@@ -26,6 +26,7 @@ Partial Class frmSam
         Me.CmdClose = New System.Windows.Forms.Button()
         Me.CmdAT = New System.Windows.Forms.Button()
         Me.CmdDota = New System.Windows.Forms.Button()
+        Me.CmdParameters = New System.Windows.Forms.Button()
         Me.CmdSetup = New System.Windows.Forms.Button()
         Me.TxtTerm = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -82,9 +83,17 @@ Partial Class frmSam
         Me.CmdDota.TabIndex = 4
         Me.CmdDota.Text = "Firmware update"
         '
+        'CmdParameters
+        '
+        Me.CmdParameters.Location = New System.Drawing.Point(244, 42)
+        Me.CmdParameters.Name = "CmdParameters"
+        Me.CmdParameters.Size = New System.Drawing.Size(110, 23)
+        Me.CmdParameters.TabIndex = 5
+        Me.CmdParameters.Text = "Parameters"
+        '
         'CmdSetup
         '
-        Me.CmdSetup.Location = New System.Drawing.Point(244, 42)
+        Me.CmdSetup.Location = New System.Drawing.Point(476, 42)
         Me.CmdSetup.Name = "CmdSetup"
         Me.CmdSetup.Size = New System.Drawing.Size(110, 23)
         Me.CmdSetup.TabIndex = 7
@@ -105,6 +114,7 @@ Partial Class frmSam
         Me.ClientSize = New System.Drawing.Size(624, 446)
         Me.Controls.Add(Me.TxtTerm)
         Me.Controls.Add(Me.CmdSetup)
+        Me.Controls.Add(Me.CmdParameters)
         Me.Controls.Add(Me.CmdDota)
         Me.Controls.Add(Me.CmdAT)
         Me.Controls.Add(Me.CmdClose)
@@ -126,6 +136,7 @@ Partial Class frmSam
     Friend WithEvents CmdClose As System.Windows.Forms.Button
     Friend WithEvents CmdAT As System.Windows.Forms.Button
     Friend WithEvents CmdDota As System.Windows.Forms.Button
+    Friend WithEvents CmdParameters As System.Windows.Forms.Button
     Friend WithEvents CmdSetup As System.Windows.Forms.Button
     Friend WithEvents TxtTerm As System.Windows.Forms.TextBox
 End Class

@@ -77,6 +77,10 @@ Public Class frmSam
         frmDota.Show()
     End Sub
 
+    Private Sub CmdParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdParameters.Click
+        frmFullParameters.Show()
+    End Sub
+
     Private Sub CmdSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSetup.Click
         frmSystemSetup.Show()
     End Sub

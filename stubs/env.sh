@@ -45,6 +45,7 @@ start_units() {
   unit 127.0.0.2 7002 --model EC21 --radio LTE --imei 356938035643802
   unit 127.0.0.3 7003 --model HE910-EUD --radio WCDMA --imei 356938035643803 --user admin --password secret
   unit 127.0.0.4 0 --model EC21 --radio WCDMA --imei 356938035643804 --reg 5
+  unit 127.0.0.5 0 --model BG96 --radio LTE --imei 356938035643805
 }
 
 stop_units() {
