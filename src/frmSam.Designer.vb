@@ -27,6 +27,7 @@ Partial Class frmSam
         Me.CmdAT = New System.Windows.Forms.Button()
         Me.CmdDota = New System.Windows.Forms.Button()
         Me.CmdParameters = New System.Windows.Forms.Button()
+        Me.CmdPoll = New System.Windows.Forms.Button()
         Me.CmdSetup = New System.Windows.Forms.Button()
         Me.TxtTerm = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -91,6 +92,14 @@ Partial Class frmSam
         Me.CmdParameters.TabIndex = 5
         Me.CmdParameters.Text = "Parameters"
         '
+        'CmdPoll
+        '
+        Me.CmdPoll.Location = New System.Drawing.Point(360, 42)
+        Me.CmdPoll.Name = "CmdPoll"
+        Me.CmdPoll.Size = New System.Drawing.Size(110, 23)
+        Me.CmdPoll.TabIndex = 6
+        Me.CmdPoll.Text = "Poll"
+        '
         'CmdSetup
         '
         Me.CmdSetup.Location = New System.Drawing.Point(476, 42)
@@ -114,6 +123,7 @@ Partial Class frmSam
         Me.ClientSize = New System.Drawing.Size(624, 446)
         Me.Controls.Add(Me.TxtTerm)
         Me.Controls.Add(Me.CmdSetup)
+        Me.Controls.Add(Me.CmdPoll)
         Me.Controls.Add(Me.CmdParameters)
         Me.Controls.Add(Me.CmdDota)
         Me.Controls.Add(Me.CmdAT)
@@ -137,6 +147,7 @@ Partial Class frmSam
     Friend WithEvents CmdAT As System.Windows.Forms.Button
     Friend WithEvents CmdDota As System.Windows.Forms.Button
     Friend WithEvents CmdParameters As System.Windows.Forms.Button
+    Friend WithEvents CmdPoll As System.Windows.Forms.Button
     Friend WithEvents CmdSetup As System.Windows.Forms.Button
     Friend WithEvents TxtTerm As System.Windows.Forms.TextBox
 End Class

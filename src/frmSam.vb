@@ -81,6 +81,10 @@ Public Class frmSam
         frmFullParameters.Show()
     End Sub
 
+    Private Sub CmdPoll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPoll.Click
+        frmPoll.Show()
+    End Sub
+
     Private Sub CmdSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSetup.Click
         frmSystemSetup.Show()
     End Sub
