@@ -39,7 +39,7 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
-    Public Sub Write_OverUdp_ThenReadBack()
+    Public Sub Write_OverUdp_ThenReadBack_AndTheLoginChangeTakesEffect()
         Dim p = OpenParameters()
         p.RadioButtonUDP.Checked = True
         p.TxtSam_IP.Text = "127.0.0.5"
@@ -57,6 +57,24 @@ Public Class ParametersTests
         Assert.Equal("test.apn", p.TxtSam_APN.Text)
         Assert.Equal("10.1.2.3", p.TxtSam_PDNSIP.Text)
         Assert.Equal("0398765432", p.TxtSam_Dial2.Text)
+
+        ' A login change: the unit then asks for the new password, and LogIn with it works.
+        p.ChkLogin.Checked = True
+        p.TxtNewLoginUsername.Text = "tech"
+        p.TxtNewLoginPassword.Text = "pw1"
+        p.TxtLoginPassword.Text = ""
+        Click(p.CmdUpdate)
+        Forms.frmSam.TxtTerm.Text = ""
+        Click(p.CmdRead)
+        Assert.Contains("Required Login", Forms.frmSam.TxtTerm.Text)
+        p.TabControl1.SelectedTab = p.TabPage2
+        p.TxtLoginUsername.Text = "tech"
+        p.TxtLoginPassword.Text = "pw1"
+        Click(p.CmdLogIn)
+        Assert.True(WaitFor(Function() Forms.frmSam.TxtTerm.Text.Contains("$LOGIN: SUCCESSFUL")))
+        p.TxtSam_APN.Text = ""
+        Click(p.CmdRead)
+        Assert.Equal("test.apn", p.TxtSam_APN.Text)
         p.Close()
     End Sub
 

@@ -51,7 +51,11 @@ Public Module SamUnit
                 Dim target As IPEndPoint = from
                 sessions(key) = New Session(Sub(s) udp.Send(Latin1.GetBytes(s), Latin1.GetByteCount(s), target), False)
             End If
-            sessions(key).Feed(Latin1.GetString(data))
+            Try
+                sessions(key).Feed(Latin1.GetString(data))
+            Catch ex As Exception
+                Console.WriteLine(ex.ToString)
+            End Try
         Loop
     End Sub
 
