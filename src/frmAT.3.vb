@@ -69,13 +69,13 @@ Partial Public Class frmAT
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
                                         Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(readybyte, _
                        0, _
                        readybyte.Length, _
                        SocketFlags.None, _
                        RemoteUDPEndPoint)
             timer100ms = 50 '5 seconds timeout
-            PSDInbuff = ""
             idle = False
             Do While (Not idle) And (timer100ms <> 0)
                 Application.DoEvents()
@@ -101,9 +101,9 @@ Partial Public Class frmAT
             If TCPClientSocket.Connected = True Then
                 ' Only TCP appends LF after the CR.
                 readybyte = System.Text.Encoding.ASCII.GetBytes(cmdtoissue & vbCr & vbLf)
+                PSDInbuff = ""
                 TCPClientSocket.Send(readybyte, 0, readybyte.Length, SocketFlags.None)
                 timer100ms = 50 '5 seconds timeout
-                PSDInbuff = ""
                 idle = False
                 Do While (Not idle) And (timer100ms <> 0) 'wait for reply
                     Application.DoEvents()
@@ -163,9 +163,9 @@ Partial Public Class frmAT
                 ' cmdtoissue already ends with CR LF, so the TCP payload ends with CR LF CR LF.
                 ' The UDP payload ends with CR LF CR.
                 readybyte = System.Text.Encoding.ASCII.GetBytes(cmdtoissue & vbCr & vbLf)
+                PSDInbuff = ""
                 TCPClientSocket.Send(readybyte, 0, readybyte.Length, SocketFlags.None)
                 timer100ms = 50 '5 seconds timeout
-                PSDInbuff = ""
                 PreviousMessage = "TCP"
             End If
         End If
@@ -179,13 +179,13 @@ Partial Public Class frmAT
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
                                         Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(readybyte, _
                        0, _
                        readybyte.Length, _
                        SocketFlags.None, _
                        RemoteUDPEndPoint)
             timer100ms = 50 '5 seconds timeout
-            PSDInbuff = ""
             PreviousMessage = "UDP"
         End If
         idle = False

@@ -60,9 +60,9 @@ Partial Public Class frmAT
             If TCPClientSocket.Connected = True Then
                 ' AT_Str already ends in CR LF, so the modem gets CR LF CR here.
                 Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(AT_Str + CR)
+                PSDInbuff = ""
                 TCPClientSocket.Send(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None)
                 timer100ms = 50
-                PSDInbuff = ""
                 CmdStr = "TCP"
             End If
         End If
@@ -75,9 +75,9 @@ Partial Public Class frmAT
             ' The receive is posted before SendTo so a reply that comes back at once already has a
             ' pending receive to land in.
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
-            PSDInbuff = ""
             CmdStr = "UDP"
         End If
 
@@ -353,9 +353,9 @@ Partial Public Class frmAT
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
                 Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(AT_Str + CR)
+                PSDInbuff = ""
                 TCPClientSocket.Send(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None)
                 timer100ms = 50
-                PSDInbuff = ""
                 CmdStr = "TCP"
             End If
         End If
@@ -366,10 +366,10 @@ Partial Public Class frmAT
             'send this datagram to SAM ppp ip address and UDP-CMD port
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            PSDInbuff = ""
             'here we send the command
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
-            PSDInbuff = ""
             CmdStr = "UDP"
         End If
 

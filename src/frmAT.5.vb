@@ -458,10 +458,10 @@ OnError:
 
         Dim asktemp, s As String, tn1 As Boolean
         Dim datatosend() As Byte = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand + vbCrLf)
+        PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
         'check for response back
-        PSDInbuff = ""
         asktemp = ""
         tn1 = False
         ' DoEvents lets receive callbacks and timers run while waiting. The loop ends on the
@@ -493,10 +493,10 @@ OnError:
 
         Dim asktemp, s As String, tn1 As Boolean
         Dim datatosend() As Byte = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand + vbCrLf)
+        PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
         'check for response back
-        PSDInbuff = ""
         asktemp = ""
         tn1 = False
         While (tn1 = False) And (timer100ms <> 0) And (CancelSend = False)
@@ -533,10 +533,10 @@ OnError:
         ' The receive is armed before SendTo so that a fast reply is not missed.
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, _
                                         New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        PSDInbuff = ""
         UDPSocket.SendTo(datatosend, 0, datatosend.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
         'check for response back
-        PSDInbuff = ""
         asktemp = ""
         tn1 = False
         While (tn1 = False) And (timer100ms <> 0) And (CancelSend = False)

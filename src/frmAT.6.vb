@@ -13,9 +13,9 @@ Partial Public Class frmAT
         ' The receive is posted before the datagram is sent so that a reply arriving at once still
         ' has a pending receive to land in.
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        PSDInbuff = ""
         UDPSocket.SendTo(askbuffer, 0, askbuffer.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
-        PSDInbuff = ""
         line = ""
         loopexit = False
         ' The loop ends on an OK or ERROR line, when timer100ms reaches zero, or when CancelSend
@@ -126,11 +126,11 @@ Partial Public Class frmAT
             askbuffer = System.Text.Encoding.ASCII.GetBytes(fs & vbCr)
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(askbuffer, 0, askbuffer.Length, SocketFlags.None, RemoteUDPEndPoint)
 
 
             timer100ms = 50
-            PSDInbuff = ""
             loopexit = False
             Do Until loopexit Or timer100ms = 0
                 Application.DoEvents()
@@ -148,10 +148,10 @@ Partial Public Class frmAT
             If TCPClientSocket.Connected Then
                 Dim WRBuffer As Byte()
                 WRBuffer = System.Text.Encoding.ASCII.GetBytes(fs & vbCrLf)
+                PSDInbuff = ""
                 TCPClientSocket.Send(WRBuffer, 0, WRBuffer.Length, SocketFlags.None)
 
                 timer100ms = 50
-                PSDInbuff = ""
                 loopexit = False
                 Do Until loopexit Or timer100ms = 0
                     Application.DoEvents()

@@ -1772,10 +1772,10 @@ Public Class frmDota
         Dim buff As String
         Dim mac() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCr & vbLf)
         'Do simple ask
+        PSDInbuff = ""
         TCPClientSocket.Send(mac, 0, mac.Length, SocketFlags.None)
         'Timer check if no respond
         timer100ms = 100
-        PSDInbuff = ""
         outbuff = ""
         Dim flag As Boolean = False
         While Not (flag) And Not timer100ms = 0 And CancelSend = False
@@ -1804,9 +1804,9 @@ Public Class frmDota
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
+        PSDInbuff = ""
         UDPSocket.SendTo(mac, 0, mac.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
-        PSDInbuff = ""
         outbuff = ""
         Dim flag As Boolean = False
         While Not (flag) And Not timer100ms = 0 And CancelSend = False

@@ -306,12 +306,12 @@ CmdDisconnectTCPErr:
             ' The receive is armed before SendTo so a fast reply from the device cannot arrive
             ' while nothing is listening for it.
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(CMD, 0, CMD.Length, SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 100
 
             'wait and check reply from sam
-            PSDInbuff = ""
             result = False
             Do Until result = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
@@ -338,12 +338,12 @@ CmdDisconnectTCPErr:
             If TCPClientSocket.Connected = True Then
 
                 CMD = Encoding.ASCII.GetBytes(buffer & vbCrLf)
+                PSDInbuff = ""
                 TCPClientSocket.Send(CMD, 0, CMD.Length, SocketFlags.None)
 
                 timer100ms = 100
 
                 'wait and check reply from sam
-                PSDInbuff = ""
                 result = False
                 Do Until result = True Or timer100ms = 0 Or cancelform = True
                     Application.DoEvents()

@@ -32,6 +32,7 @@ Partial Public Class frmFullParameters
             timer100ms = 50
 
         End If
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             conv_IP = Nothing
@@ -112,7 +113,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
             Application.DoEvents()
@@ -174,6 +174,7 @@ Partial Public Class frmFullParameters
 
         End If
 
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
@@ -215,7 +216,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
 
@@ -267,6 +267,7 @@ Partial Public Class frmFullParameters
             timer100ms = 50
 
         End If
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
@@ -320,7 +321,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
 
@@ -375,6 +375,7 @@ Partial Public Class frmFullParameters
 
         End If
 
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
@@ -428,7 +429,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
 
@@ -489,6 +489,7 @@ Partial Public Class frmFullParameters
 
         End If
 
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
@@ -527,7 +528,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
             Application.DoEvents()
@@ -579,6 +579,7 @@ Partial Public Class frmFullParameters
 
         End If
 
+        PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
             ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
@@ -617,7 +618,6 @@ Partial Public Class frmFullParameters
 
         'clear data in buffer
         UARTInbuff = ""
-        PSDInbuff = ""
 
         Do While (timer100ms <> 0)
 

@@ -19,14 +19,14 @@ Partial Public Class frmFullParameters
         Dim bytesToSend As Byte() = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
         Dim atline As String
         Dim atcomplete As Boolean
+        ' clear the receive buffer
+        PSDInbuff = ""
         ' Send command
         TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, SocketFlags.None)
         ' receive buffer 'PSDInbuff'
 
         ' Receive one reply  for 10 second timeout
         timer100ms = 100
-        ' clear the receive buffer
-        PSDInbuff = ""
         asktcp_string1 = ""
         atcomplete = False
 
@@ -66,14 +66,14 @@ Partial Public Class frmFullParameters
         Dim bytesToSend As Byte() = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
         Dim atline As String
         Dim atcomplete As Boolean
+        ' clear the receive buffer
+        PSDInbuff = ""
         ' Send command
         TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, SocketFlags.None)
         ' receive buffer 'PSDInbuff'
 
         ' Receive one reply  for 10 second timeout
         timer100ms = 100
-        ' clear the receive buffer
-        PSDInbuff = ""
         asktcp_string2 = ""
         atcomplete = False
 
@@ -119,14 +119,14 @@ Partial Public Class frmFullParameters
                                                         RemoteUDPEndPoint,
                                                         AddressOf UDPStreamReceiver,
                                                         Nothing)
+        ' clear the receive buffer
+        PSDInbuff = ""
         ' Send command
         UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, SocketFlags.None, RemoteUDPEndPoint)
         ' receive buffer 'PSDInbuff'
 
         ' Receive one reply  for 10 second timeout
         timer100ms = 100
-        ' clear the receive buffer
-        PSDInbuff = ""
         askudp_string1 = ""
         atcomplete = False
 
@@ -167,14 +167,14 @@ Partial Public Class frmFullParameters
                                                        RemoteUDPEndPoint,
                                                        AddressOf UDPStreamReceiver,
                                                        Nothing)
+        ' clear the receive buffer
+        PSDInbuff = ""
         ' Send command
         UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, SocketFlags.None, RemoteUDPEndPoint)
         ' receive buffer 'PSDInbuff'
 
         ' Receive one reply  for 10 second timeout
         timer100ms = 100
-        ' clear the receive buffer
-        PSDInbuff = ""
         askudp_string2 = ""
         atcomplete = False
 

@@ -73,10 +73,10 @@ Partial Public Class frmFullParameters
 			' The receive is posted before SendTo so a read is already waiting when the reply
 			' comes.
 			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			PSDInbuff = ""
 			UDPSocket.SendTo(Sendbytes, 0, Sendbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50
-			PSDInbuff = ""
 			recievedok = False
 			Do While recievedok = False And timer100ms <> 0
 				System.Windows.Forms.Application.DoEvents()
@@ -99,10 +99,10 @@ Partial Public Class frmFullParameters
 				' TCP ends the command with CRLF, while serial and UDP use CR only.
 				Sendbytes = System.Text.Encoding.ASCII.GetBytes(txbuff & vbCrLf)
 				
+				PSDInbuff = ""
 				TCPClientSocket.Send(Sendbytes, 0, Sendbytes.Length, SocketFlags.None)
 				
 				timer100ms = 50
-				PSDInbuff = ""
 				recievedok = False
 				Do While recievedok = False And timer100ms <> 0
 					System.Windows.Forms.Application.DoEvents()

@@ -346,12 +346,12 @@ Partial Public Class frmPoll
         ' The receive is armed before the send so a fast reply is not missed. Each completed
         ' receive re-arms itself in UDPStreamReceiver.
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        PSDInbuff = ""
         UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
 
         ' Timer1 ticks at the default 100 ms interval and counts this down, so 30 gives roughly 3
         ' seconds before the call gives up.
         timer100ms = 30
-        PSDInbuff = ""
         tempstr1 = ""
         Dim timout As Boolean = False
         ' DoEvents has to run inside the wait. It lets Timer1 tick, lets the Invoke from the
