@@ -308,6 +308,8 @@ Partial Public Class frmAT
     ''' Shows and enables the controls of the chosen access method and hides the others'.
     ''' </summary>
     Private Sub show_method_controls(ip As Boolean, dial As Boolean, phone As Boolean, connect As Boolean)
+        ' A signal display that is running is ended as Clear Signal Bar ends it.
+        If Timer2.Enabled Then CmdStopDisplaySignal_Click(Me, Nothing)
         TxtSam_IP.Enabled = ip
         TxtSam_IP.Visible = ip
         TxtSam_Dialno.Enabled = dial

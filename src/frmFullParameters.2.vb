@@ -240,13 +240,13 @@ Partial Public Class frmFullParameters
         If tmpReportLogMode = "1" Then ChkLogModem.Checked = True
 
         ' A TCP mode other than "0" or "1" selects neither TCP radio button.
-        If tmpTcpMode = "0" Then RadioButtonTCPServer.Select()
-        If tmpTcpMode = "1" Then RadioButtonTCPClient.Select()
+        If tmpTcpMode = "0" Then RadioButtonTCPServer.Checked = True
+        If tmpTcpMode = "1" Then RadioButtonTCPClient.Checked = True
         ' SAM modes "0" to "3" map to the four mode buttons. Any other value selects none of them.
-        If tmpSAMMode = "0" Then RadioButtonModem.Select()
-        If tmpSAMMode = "1" Then RadioButtonGPRS.Select()
-        If tmpSAMMode = "2" Then RadioButtonGSM.Select()
-        If tmpSAMMode = "3" Then RadioButtonLanvevo.Select()
+        If tmpSAMMode = "0" Then RadioButtonModem.Checked = True
+        If tmpSAMMode = "1" Then RadioButtonGPRS.Checked = True
+        If tmpSAMMode = "2" Then RadioButtonGSM.Checked = True
+        If tmpSAMMode = "3" Then RadioButtonLanvevo.Checked = True
         If tmpDDNSMode = "0" Then ChkDDNS.Checked = False
         If tmpDDNSMode = "1" Then ChkDDNS.Checked = True
 
@@ -392,9 +392,9 @@ Partial Public Class frmFullParameters
         CboSam_Datalen.Text = "8"
         CboSam_Parity.Text = "NONE"
         ChkLogModem.Checked = False
-        ' Select on a radio button also clears the other buttons in its group.
-        RadioButtonTCPServer.Select()
-        RadioButtonModem.Select()
+        ' Checking a radio button also clears the other buttons in its group.
+        RadioButtonTCPServer.Checked = True
+        RadioButtonModem.Checked = True
 
         TxtSam_PDNSIP.Text = "8.8.8.8"
         TxtSam_SDNSIP.Text = "8.8.4.4"
@@ -407,7 +407,7 @@ Partial Public Class frmFullParameters
         TxtSamLGSmsDelay.Text = "60"
 
         ' PAP is the default, the same as the load fallback for a missing PPPAuth value.
-        RadioButtonPAP.Select()
+        RadioButtonPAP.Checked = True
 
     End Sub
 

@@ -59,10 +59,10 @@ Partial Public Class frmFullParameters
                 If StrComp(Mid(line, 1, 9), "TCPMODE: ", 1) = 0 Then
                     Thost = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     If Thost = "0" Then
-                        RadioButtonTCPServer.Select()
+                        RadioButtonTCPServer.Checked = True
                     End If
                     If Thost = "1" Then
-                        RadioButtonTCPClient.Select()
+                        RadioButtonTCPClient.Checked = True
                     End If
                 End If
 
@@ -107,16 +107,16 @@ Partial Public Class frmFullParameters
                 If StrComp(Mid(line, 1, 9), "SAMMODE: ", 1) = 0 Then
                     PRX = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     If PRX = "0" Then
-                        RadioButtonModem.Select()
+                        RadioButtonModem.Checked = True
                     End If
                     If PRX = "1" Then
-                        RadioButtonGPRS.Select()
+                        RadioButtonGPRS.Checked = True
                     End If
                     If PRX = "2" Then
-                        RadioButtonGSM.Select()
+                        RadioButtonGSM.Checked = True
                     End If
                     If PRX = "3" Then
-                        RadioButtonLanvevo.Select()
+                        RadioButtonLanvevo.Checked = True
                     End If
                     ' Ends the loop after this line. Lines still in the buffer, such as later keys
                     ' of the same report, stay in parameters for the next call.
@@ -327,7 +327,7 @@ Partial Public Class frmFullParameters
         ChkLogModem.Checked = False
         ' The TCP mode, SAM mode and PPP auth radio groups go back to their first choices: server,
         ' modem and PAP.
-        RadioButtonTCPServer.Select()
+        RadioButtonTCPServer.Checked = True
         TxtSam_RUDPIP.Text = ""
         TxtSam_RUDPPort.Text = ""
         TxtSam_LUDPPort.Text = ""
@@ -364,7 +364,7 @@ Partial Public Class frmFullParameters
         ChkSerialLock.Checked = False
         TxtSam_LoginTimeOut.Text = ""
         TxtSam_SessionIdleTime.Text = ""
-        RadioButtonModem.Select()
+        RadioButtonModem.Checked = True
         TxtSam_ModemBreakTime.Text = ""
         TxtSam_SerialBreakTime.Text = ""
         TxtSam_PDNSIP.Text = ""
@@ -374,7 +374,7 @@ Partial Public Class frmFullParameters
         TxtSamLGSMSMsg.Text = ""
         TxtSamPeriodicReset.Text = ""
         TxtSamLGSmsDelay.Text = ""
-        RadioButtonPAP.Select()
+        RadioButtonPAP.Checked = True
 
     End Sub
 

@@ -179,7 +179,10 @@ Public Class ATCommandTests
         DisplaySignal(at)
         Assert.Contains("Roam Network", at.NetworkLabel.Text)
         Assert.Contains("4C5D", at.CellIDLabel.Text)
-        at.CmdStopDisplaySignal.PerformClick()
+        ' Another access method ends the display as Clear Signal Bar does.
+        at.RadioButtonSMS.Checked = True
+        Assert.False(at.Timer2.Enabled)
+        Assert.True(at.txtOutput.Visible AndAlso at.CmdStartDisplaySignal.Visible AndAlso Not at.CmdStopDisplaySignal.Visible)
         at.Close()
         sam.Close()
     End Sub

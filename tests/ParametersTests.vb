@@ -24,7 +24,11 @@ Public Class ParametersTests
         Dim sam = OpenMain(SERIAL3)
         Dim p = OpenParameters()
         Assert.Equal("SUCCESSFUL", sam.ask_string1("AT$LOGIN=2,admin,secret", "$LOGIN: "))
+        ' Modes other than the form's: Read checks their radio buttons, and Write sends them back.
+        sam.ask_string1("AT$PARAMETERS=TCPMODE=1,SAMMODE=2", "Saved")
         Click(p.CmdRead)
+        Assert.True(p.RadioButtonTCPClient.Checked AndAlso p.RadioButtonGSM.Checked)
+        Assert.False(p.RadioButtonTCPServer.Checked OrElse p.RadioButtonModem.Checked)
         Assert.Equal("telstra.internet", p.TxtSam_APN.Text)
         Assert.Equal("11111", p.TxtSam_LTCPPort.Text)
         Assert.Equal("60", p.TxtSam_DNSTTL.Text)
@@ -33,6 +37,10 @@ Public Class ParametersTests
         Assert.Equal("secret", p.TxtNewLoginPassword.Text.TrimEnd(Chr(0)))
         ' The window's terminal mirrors the main one.
         Assert.True(WaitFor(Function() p.TxtTerm.Text = sam.TxtTerm.Text AndAlso p.TxtTerm.Text.Contains("$LOGIN: 1,admin,")))
+        Click(p.CmdUpdate)
+        Assert.Equal("1", sam.ask_string1("AT$PARAMETERS?", "TCPMODE: "))
+        Assert.Equal("2", sam.ask_string1("AT$PARAMETERS?", "SAMMODE: "))
+        sam.ask_string1("AT$PARAMETERS=TCPMODE=0,SAMMODE=1", "Saved")
         LogOut(sam)
         p.Close()
         sam.Close()
