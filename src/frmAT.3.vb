@@ -62,13 +62,13 @@ Partial Public Class frmAT
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before SendTo so that it is already pending when the reply
             ' comes back. This endpoint is passed by reference and gets the sender's address.
-            UDPSocket.BeginReceiveFrom(readBuffer, _
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, _
                                         0, _
                                         READ_BUFFER_SIZE, _
                                         0, _
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
-                                        Nothing)
+                                        Nothing) : UDPReceiving = True
             PSDInbuff = ""
             UDPSocket.SendTo(readybyte, _
                        0, _
@@ -172,13 +172,13 @@ Partial Public Class frmAT
         If RadioButtonUDP.Checked = True Then
             readybyte = System.Text.Encoding.ASCII.GetBytes(cmdtoissue & vbCr)
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, _
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, _
                                         0, _
                                         READ_BUFFER_SIZE, _
                                         0, _
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
-                                        Nothing)
+                                        Nothing) : UDPReceiving = True
             PSDInbuff = ""
             UDPSocket.SendTo(readybyte, _
                        0, _

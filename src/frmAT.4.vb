@@ -74,7 +74,7 @@ Partial Public Class frmAT
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before SendTo so a reply that comes back at once already has a
             ' pending receive to land in.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
             PSDInbuff = ""
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
@@ -365,7 +365,7 @@ Partial Public Class frmAT
 
             'send this datagram to SAM ppp ip address and UDP-CMD port
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
             PSDInbuff = ""
             'here we send the command
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)

@@ -62,7 +62,8 @@ Partial Public Class frmAT
 
                 End If
             Else
-                Timer3.Interval = READ_BUFFER_SIZE
+                ' TCP is no longer connected: the display ends as Clear Signal Bar ends it.
+                CmdStopDisplaySignal_Click(sender, e)
 
             End If
         End If
@@ -269,6 +270,8 @@ OnError:
         Dim u, v As UInt32
         Dim send_at_res, s As Boolean, stemp As String
         CmdLogIn.Enabled = False
+        ' An error (a closed port, a reply that does not parse) enables LogIn again at LogInError.
+        On Error GoTo LogInError
         ' Stored credentials are looked up only when a field is empty, so typed values always take
         ' precedence. COM looks them up by IMEI.
         If (Len(TxtLoginUsername.Text) = 0 Or Len(TxtLoginPassword.Text) = 0) And RadioButtonCOM.Checked Then
@@ -294,7 +297,7 @@ OnError:
                 'login command
                 If Len(h) > 0 Then
                     ' The challenge reply must hold a comma. With no comma InStr returns 0, Mid
-                    ' gets length -1 and throws.
+                    ' gets length -1 and throws, which ends at LogInError.
                     k = Mid(h, 1, InStr(h, ",") - 1)
                     ' Only the last 9 digits of the first field are kept so that CUInt cannot
                     ' overflow: 999,999,999 is below the UInt32 limit of 4,294,967,295. For
@@ -452,6 +455,10 @@ OnError:
         End If
 
         CmdLogIn.Enabled = True
+        Exit Sub
+LogInError:
+        MsgBox(ErrorToString(), MsgBoxStyle.Exclamation, APP)
+        CmdLogIn.Enabled = True
     End Sub
 
     Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
@@ -531,8 +538,8 @@ OnError:
         ' effect immediately.
         RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         ' The receive is armed before SendTo so that a fast reply is not missed.
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, _
-                                        New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, _
+                                        New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
         PSDInbuff = ""
         UDPSocket.SendTo(datatosend, 0, datatosend.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100

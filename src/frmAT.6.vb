@@ -12,7 +12,7 @@ Partial Public Class frmAT
         RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         ' The receive is posted before the datagram is sent so that a reply arriving at once still
         ' has a pending receive to land in.
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
         PSDInbuff = ""
         UDPSocket.SendTo(askbuffer, 0, askbuffer.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
@@ -84,8 +84,10 @@ Partial Public Class frmAT
 
     Private Sub CmdSend_Click(sender As Object, e As EventArgs) Handles CmdSend.Click
         ' Sending stays disabled while the wait loops call DoEvents, so a second click cannot
-        ' start another send. Every exit path must enable it again.
+        ' start another send. Every exit path must enable it again, an error (a closed port, a
+        ' failed socket send) through SendError.
         CmdSend.Enabled = False
+        On Error GoTo SendError
 
         Dim loopexit As Boolean
 
@@ -125,7 +127,7 @@ Partial Public Class frmAT
             Dim askbuffer As Byte()
             askbuffer = System.Text.Encoding.ASCII.GetBytes(fs & vbCr)
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
             PSDInbuff = ""
             UDPSocket.SendTo(askbuffer, 0, askbuffer.Length, SocketFlags.None, RemoteUDPEndPoint)
 
@@ -193,6 +195,10 @@ Partial Public Class frmAT
             End If
         End If
 
+        CmdSend.Enabled = True
+        Exit Sub
+SendError:
+        MsgBox(ErrorToString(), MsgBoxStyle.Exclamation, APP)
         CmdSend.Enabled = True
     End Sub
 

@@ -18,7 +18,7 @@ Partial Public Class frmAT
 
     ''' <summary>
     ''' Runs on a socket worker thread. Any exception, including one from closing the socket, ends
-    ''' the receive chain.
+    ''' the receive chain, and the next command posts a new one.
     ''' </summary>
     Private Sub UDPStreamReceiver(ByVal ar As System.IAsyncResult)
         Try
@@ -26,6 +26,7 @@ Partial Public Class frmAT
             RaiseEvent LineReceived(System.Text.Encoding.ASCII.GetString(readBuffer, 0, NumIPBytes))
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         Catch ex As Exception
+            UDPReceiving = False
         End Try
     End Sub
 

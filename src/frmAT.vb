@@ -49,6 +49,11 @@ Partial Public Class frmAT
     Dim PSDClonebuff As String
 
     Dim UDPSocket As Socket
+    ''' <summary>
+    ''' True while a receive is posted on UDPSocket. UDPStreamReceiver posts the next one itself,
+    ''' so a command posts one only when none is pending.
+    ''' </summary>
+    Dim UDPReceiving As Boolean
     Dim TCPClientSocket As Socket
 
     Dim ModuleType As String

@@ -33,6 +33,11 @@ Public Class frmDota
     Const READ_BUFFER_SIZE = 2000
     Private readBuffer(READ_BUFFER_SIZE) As Byte
     Private UDPSocket As Socket
+    ''' <summary>
+    ''' True while a receive is posted on UDPSocket. UDPStreamReceiver posts the next one itself,
+    ''' so a command posts one only when none is pending.
+    ''' </summary>
+    Private UDPReceiving As Boolean
     Public TCPClientSocket As Socket
     Private RemoteUDPEndPoint As IPEndPoint
     Private LocalUDPEndPoint As IPEndPoint
@@ -142,7 +147,7 @@ Public Class frmDota
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before any command is sent, so the first UDP reply reaches
             ' PSDInbuff.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
         End If
 
         ' An empty file box opens the Browse dialog before validation.
@@ -222,12 +227,12 @@ Public Class frmDota
 
     Private Sub CmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdBrowse.Click
         OpenFileOpen.Title = "Firmware File"
-        OpenFileOpen.InitialDirectory = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "updatefilename", Nothing))
+        OpenFileOpen.InitialDirectory = IO.Path.GetDirectoryName(CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "updatefilename", Nothing)))
 
         OpenFileOpen.Filter = "DWL Files (*.bin)|*.bin|All Files (*.*)|*.*"
         Do
             OpenFileOpen.FileName = ""
-            OpenFileOpen.ShowDialog()
+            If OpenFileOpen.ShowDialog() <> DialogResult.OK Then Exit Sub
             If Err.Number = 2 Then
                 MsgBox(ErrorToString(), MsgBoxStyle.Exclamation)
                 Err.Clear()
@@ -368,9 +373,9 @@ Public Class frmDota
         Dim buff As String
 
         If (MODE_CRC = False) Then
-            ' Everything after the first dot in the whole path must be exactly "bin" or "BIN".
-            ' "fw.v2.bin" is rejected.
-            buff = Mid$(filename, InStr(filename, ".") + 1)
+            ' Everything after the last dot must be exactly "bin" or "BIN". "fw.v2.bin" is
+            ' accepted and "fw.bin.hex" is rejected.
+            buff = Mid$(filename, InStrRev(filename, ".") + 1)
             If (buff <> "BIN") And (buff <> "bin") Then
                 MsgBox("Invalid file format(Missing .bin): Expect filename.bin", MsgBoxStyle.Exclamation, "SAM Update Manager")
                 Return (False)
@@ -946,12 +951,14 @@ Public Class frmDota
             Do While (Not flag) And (CDbl(Timer2.Tag) <> 0) And CancelSend = False
                 System.Windows.Forms.Application.DoEvents()
                 ' A $ACK: reply is accepted only when the number parsed from it equals blockno.
-                ' Any other value zeroes Timer2 so the same frame is resent straight away.
+                ' Any other value is dropped and zeroes Timer2 so the same frame is resent
+                ' straight away.
                 If (InStr(PSDInbuff, "$ACK: ") <> 0) Then
-                    If (CInt(Mid$(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
+                    If (Val(Mid$(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
                         flag = True
                     Else
                         Timer2.Tag = 0
+                        PSDInbuff = ""
                     End If
                 End If
                 ' After $NACK: the buffer is cleared and Timer2 is zeroed, which forces an
@@ -969,10 +976,11 @@ Public Class frmDota
                 End If
 
                 If (InStr(UARTInbuff, "$ACK: ") <> 0) Then
-                    If (CInt(Mid$(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
+                    If (Val(Mid$(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + Len("$ACK: "))) = blockno) Then
                         flag = True
                     Else
                         Timer2.Tag = 0
+                        UARTInbuff = ""
                     End If
                 End If
                 If (InStr(UARTInbuff, "$NACK: ") <> 0) Then
@@ -1015,7 +1023,8 @@ Public Class frmDota
 #End Region
     ''' <summary>
     ''' Runs on a socket worker thread. The next receive is posted only after the handler returns,
-    ''' and any exception, including one from closing the socket, silently ends the receive chain.
+    ''' and any exception, including one from closing the socket, ends the receive chain; the next
+    ''' command then posts a new one.
     ''' </summary>
     Private Sub UDPStreamReceiver(ByVal ar As System.IAsyncResult)
         Try
@@ -1034,7 +1043,7 @@ Public Class frmDota
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
         Catch ex As Exception
-            'Do nothing
+            UDPReceiving = False
         End Try
     End Sub
 
@@ -1614,18 +1623,19 @@ Public Class frmDota
         On Error Resume Next
 
         CmdLogIn.Enabled = False
+        CancelSend = False
 
         'Check if data login is keyed in
         If ((Len(TxtLoginUsername.Text) = 0) Or (Len(TxtLoginPassword.Text) = 0)) And (RadioButtonCOM.Checked = True) Then
             ' Stored credentials are looked up only when a field is empty and database access is
-            ' enabled. COM looks them up by IMEI, and TCP and UDP look them up by TxtSam_IP.
+            ' enabled. COM looks them up by IMEI, TCP by TxtServerIP and UDP by TxtSam_IP.
             If DataBaseEnable = True Then
                 Load_Credential_By_IMEI("", "", "", TxtLoginUsername.Text, TxtLoginPassword.Text)
             End If
         End If
         If ((Len(TxtLoginUsername.Text) = 0) Or (Len(TxtLoginPassword.Text) = 0)) And ((RadioButtonTCP.Checked = True) Or (RadioButtonUDP.Checked = True)) Then
             If DataBaseEnable = True Then
-                Load_Credential_By_IP(TxtSam_IP.Text, "", "", "", TxtLoginUsername.Text, TxtLoginPassword.Text)
+                Load_Credential_By_IP(If(RadioButtonTCP.Checked, TxtServerIP.Text, TxtSam_IP.Text), "", "", "", TxtLoginUsername.Text, TxtLoginPassword.Text)
             End If
         End If
 
@@ -1802,7 +1812,7 @@ Public Class frmDota
         ' The endpoint is rebuilt from TxtSam_IP and a receive is posted before sending, so the
         ' reply is caught even when no update has run yet.
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
 
         PSDInbuff = ""
         UDPSocket.SendTo(mac, 0, mac.Length, SocketFlags.None, RemoteUDPEndPoint)

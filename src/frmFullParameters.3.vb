@@ -305,7 +305,7 @@ CmdDisconnectTCPErr:
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is armed before SendTo so a fast reply from the device cannot arrive
             ' while nothing is listening for it.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             PSDInbuff = ""
             UDPSocket.SendTo(CMD, 0, CMD.Length, SocketFlags.None, RemoteUDPEndPoint)
 

@@ -59,7 +59,7 @@ Partial Public Class frmFullParameters
 
             ' The receive is posted before SendTo so a reply that comes back at once already has a
             ' pending receive.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -182,7 +182,7 @@ Partial Public Class frmFullParameters
             ' Parses the text already checked, and resolved if needed, in the first step.
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -274,7 +274,7 @@ Partial Public Class frmFullParameters
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -382,7 +382,7 @@ Partial Public Class frmFullParameters
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -496,7 +496,7 @@ Partial Public Class frmFullParameters
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -586,7 +586,7 @@ Partial Public Class frmFullParameters
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
             UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50

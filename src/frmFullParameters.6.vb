@@ -110,15 +110,15 @@ Partial Public Class frmFullParameters
         Dim atcomplete As Boolean
         'begin reception
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        ' The receive is started before SendTo, so a reply has a pending receive to land in. Each
-        ' call starts one receive into readBuffer (2000 bytes).
-        UDPSocket.BeginReceiveFrom(readBuffer,
+        ' The receive is started before SendTo, so a reply has a pending receive to land in. A
+        ' call starts one receive into readBuffer (2000 bytes) only when none is pending.
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer,
                                                         0,
                                                         READ_BUFFER_SIZE,
                                                         SocketFlags.None,
                                                         RemoteUDPEndPoint,
                                                         AddressOf UDPStreamReceiver,
-                                                        Nothing)
+                                                        Nothing) : UDPReceiving = True
         ' clear the receive buffer
         PSDInbuff = ""
         ' Send command
@@ -160,13 +160,13 @@ Partial Public Class frmFullParameters
         Dim atcomplete As Boolean
         'begin reception
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        UDPSocket.BeginReceiveFrom(readBuffer,
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer,
                                                        0,
                                                        READ_BUFFER_SIZE,
                                                        SocketFlags.None,
                                                        RemoteUDPEndPoint,
                                                        AddressOf UDPStreamReceiver,
-                                                       Nothing)
+                                                       Nothing) : UDPReceiving = True
         ' clear the receive buffer
         PSDInbuff = ""
         ' Send command
@@ -213,9 +213,8 @@ Partial Public Class frmFullParameters
                 atcomplete = True
             End If
         Loop
-        ' Only a timeout returns False here. When the loop ends through atcomplete or cancelform,
-        ' the message text is still written.
-        If timer100ms = 0 Then
+        ' A timeout or Exit (cancelform) returns False here, and the message text is not written.
+        If timer100ms = 0 Or cancelform Then
             Return (False)
         End If
         ' ChrW(26) is Ctrl-Z, which ends the message body after AT+CMGS.

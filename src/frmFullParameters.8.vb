@@ -259,10 +259,10 @@ Partial Public Class frmFullParameters
             i1 = CInt(CRC16B(Loginvar4))
             Byte2 = CByte(i1 Mod 256)
             Byte1 = CByte(i1 \ 256 Mod 256)
-            w1 = CUInt(Asc(Mid(Loginvar4, 1, 1)) * 16777216 + Asc(Mid(Loginvar4, 2, 1)) * 65536 + Asc(Mid(Loginvar4, 3, 1)) * 256 + Asc(Mid(Loginvar4, 4, 1)))
-            x1 = CUInt(Asc(Mid(Loginvar4, 5, 1)) * 16777216 + Asc(Mid(Loginvar4, 6, 1)) * 65536 + Asc(Mid(Loginvar4, 7, 1)) * 256 + Asc(Mid(Loginvar4, 8, 1)))
-            y1 = CUInt(Asc(Mid(Loginvar4, 9, 1)) * 16777216 + Asc(Mid(Loginvar4, 10, 1)) * 65536 + Asc(Mid(Loginvar4, 11, 1)) * 256 + Asc(Mid(Loginvar4, 12, 1)))
-            z1 = CUInt(Asc(Mid(Loginvar4, 13, 1)) * 16777216 + Asc(Mid(Loginvar4, 14, 1)) * 65536 + Asc(Mid(Loginvar4, 15, 1)) * 256 + Asc(Mid(Loginvar4, 16, 1)))
+            w1 = CUInt(Asc(Mid(Loginvar4, 1, 1)) * 16777216L + Asc(Mid(Loginvar4, 2, 1)) * 65536 + Asc(Mid(Loginvar4, 3, 1)) * 256 + Asc(Mid(Loginvar4, 4, 1)))
+            x1 = CUInt(Asc(Mid(Loginvar4, 5, 1)) * 16777216L + Asc(Mid(Loginvar4, 6, 1)) * 65536 + Asc(Mid(Loginvar4, 7, 1)) * 256 + Asc(Mid(Loginvar4, 8, 1)))
+            y1 = CUInt(Asc(Mid(Loginvar4, 9, 1)) * 16777216L + Asc(Mid(Loginvar4, 10, 1)) * 65536 + Asc(Mid(Loginvar4, 11, 1)) * 256 + Asc(Mid(Loginvar4, 12, 1)))
+            z1 = CUInt(Asc(Mid(Loginvar4, 13, 1)) * 16777216L + Asc(Mid(Loginvar4, 14, 1)) * 65536 + Asc(Mid(Loginvar4, 15, 1)) * 256 + Asc(Mid(Loginvar4, 16, 1)))
             Call K_encipher(w1, x1, TxtLoginPassword.Text)
             Call K_encipher(y1, z1, TxtLoginPassword.Text)
 
@@ -361,6 +361,7 @@ Partial Public Class frmFullParameters
                         RXstring = Mid(UDPString, 9)
                         If StrComp(Mid(RXstring, 1, 32), "Saved login settings to flash...", vbTextCompare) = 0 Then
                             TxtLoginPassword.Text = TxtNewLoginPassword.Text
+                            LoginComplete = True
                         End If
                     End If
                 End If

@@ -20,8 +20,9 @@ Partial Public Class frmFullParameters
 		Dim recievedok As Boolean
 		
 		' Disabled first so a second click cannot re-enter this handler while the DoEvents loops
-		' below run.
+		' below run. An error (a closed port, a failed socket send) enables it again at SendError.
 		CmdSend.Enabled = False
+		On Error GoTo SendError
 		txbuff = txtSend.Text
 		
 		If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -72,7 +73,7 @@ Partial Public Class frmFullParameters
 			RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 			' The receive is posted before SendTo so a read is already waiting when the reply
 			' comes.
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
 			PSDInbuff = ""
 			UDPSocket.SendTo(Sendbytes, 0, Sendbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
 			
@@ -155,6 +156,10 @@ Partial Public Class frmFullParameters
 			
 		End If
 		
+		CmdSend.Enabled = True
+		Exit Sub
+SendError:
+		MsgBox(ErrorToString(), MsgBoxStyle.Exclamation, APP)
 		CmdSend.Enabled = True
 	End Sub
 End Class

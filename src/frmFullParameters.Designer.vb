@@ -1490,7 +1490,7 @@ Partial Class frmFullParameters
         Me.TxtSam_DDNSAgent.Enabled = False
         Me.TxtSam_DDNSAgent.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtSam_DDNSAgent.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.TxtSam_DDNSAgent.Location = New System.Drawing.Point(85, 145)
+        Me.TxtSam_DDNSAgent.Location = New System.Drawing.Point(85, 182)
         Me.TxtSam_DDNSAgent.MaxLength = 0
         Me.TxtSam_DDNSAgent.Name = "TxtSam_DDNSAgent"
         Me.TxtSam_DDNSAgent.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1519,7 +1519,7 @@ Partial Class frmFullParameters
         Me.TxtSam_DDNSAuth.Enabled = False
         Me.TxtSam_DDNSAuth.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtSam_DDNSAuth.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.TxtSam_DDNSAuth.Location = New System.Drawing.Point(85, 182)
+        Me.TxtSam_DDNSAuth.Location = New System.Drawing.Point(85, 145)
         Me.TxtSam_DDNSAuth.MaxLength = 0
         Me.TxtSam_DDNSAuth.Name = "TxtSam_DDNSAuth"
         Me.TxtSam_DDNSAuth.RightToLeft = System.Windows.Forms.RightToLeft.No

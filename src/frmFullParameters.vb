@@ -60,6 +60,11 @@ Partial Public Class frmFullParameters
     'Client UDP and TCP Sockets
     Dim UDPSocket As System.Net.Sockets.Socket
     ''' <summary>
+    ''' True while a receive is posted on UDPSocket. UDPStreamReceiver posts the next one itself,
+    ''' so a command posts one only when none is pending.
+    ''' </summary>
+    Dim UDPReceiving As Boolean
+    ''' <summary>
     ''' The TCP socket and its remote endpoint are Public, unlike the UDP socket and the local
     ''' endpoints. Code outside this form can therefore read, replace or close them. Any code here
     ''' that uses the socket should not assume it is still the same open instance.

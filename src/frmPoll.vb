@@ -16,6 +16,8 @@ Partial Public Class frmPoll
     Dim PSDInbuff As String
     Dim PSDClonebuff As String
     Dim UDPSocket As Socket
+    ' True while a receive is posted on UDPSocket; UDPStreamReceiver posts the next one itself.
+    Dim UDPReceiving As Boolean
     Dim RemoteUDPEndPoint As IPEndPoint
     Dim LocalUDPEndPoint As IPEndPoint
     Dim RemoteTCPEndPoint As IPEndPoint
@@ -32,7 +34,7 @@ Partial Public Class frmPoll
         DataBaseProvider = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "DataBaseProvider", "")
         FixedSettingsTable = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "ModemConfiguration", "")
         VariableSettingsTable = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "ModemCredential", "")
-        ModemPollTable = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "ModemPollTable", "")
+        ModemPollTable = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "ModemPollTable", "sam4q poll")
         TxtPollPeriod.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "DataBasePollPeriod", "1440")
         TxtPollAttempt.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "DataBasePollAttempt", "1")
         PollStatusStrip.Text = "Not in polling state..."
@@ -53,7 +55,7 @@ Partial Public Class frmPoll
     ''' <summary>
     ''' This runs on a socket I/O thread. After each datagram it raises LineReceived and re-arms the
     ''' receive. An exception, such as after the socket is closed on form close, ends the receive
-    ''' chain silently.
+    ''' chain, and the next request posts a new one.
     ''' </summary>
     Private Sub UDPStreamReceiver(ByVal ar As IAsyncResult)
         Try
@@ -68,7 +70,7 @@ Partial Public Class frmPoll
 
 
         Catch ex As Exception
-
+            UDPReceiving = False
         End Try
     End Sub
     Private Sub OnLineReceived(ByVal data As String)
@@ -243,10 +245,10 @@ Partial Public Class frmPoll
                 ' 12 to 14 signal levels.
                 If xtxstr(1) = ChrW(34) & "LTE" & ChrW(34) Then
                     rsrq = Val(xtxstr(7))
-                    If rssi = 65535 Then
+                    If rsrq = 65535 Then
                     Else
 
-                        dbband = Str(rssi / 5)
+                        dbband = Str(rsrq / 5)
                     End If
 
                     If rsrq >= 0 And rsrq <= 599 Then
@@ -283,7 +285,7 @@ Partial Public Class frmPoll
                             If xtxstr(4) = "03" Then
                                 dbnetcarrier = "Vodafone"
                             Else
-                                dbnetcarrier = "Unkown"
+                                dbnetcarrier = "Unknown"
                             End If
                         End If
                     End If
@@ -344,8 +346,9 @@ Partial Public Class frmPoll
         ' call because EndReceiveFrom overwrites it with the sender of the last datagram.
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSamIP.Text), SamRUDPCmdPort) ' remote end point for responses from the sam card
         ' The receive is armed before the send so a fast reply is not missed. Each completed
-        ' receive re-arms itself in UDPStreamReceiver.
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        ' receive re-arms itself in UDPStreamReceiver, so it is armed here only when none is
+        ' pending.
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
         PSDInbuff = ""
         UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
 
@@ -461,12 +464,12 @@ Partial Public Class frmPoll
                 ' Rows are ordered by Last Poll Received, so modems that have gone longest without
                 ' an answer are polled first. A cancelled run leaves the rows it did not reach at
                 ' the front for the next run.
-                sSql = "SELECT * FROM [sam4q poll] ORDER BY [sam4q poll].[Last Poll Received]"
+                sSql = "SELECT * FROM [" & ModemPollTable & "] ORDER BY [" & ModemPollTable & "].[Last Poll Received]"
                 Dim myDataAdapter As New OleDbDataAdapter(sSql, myConnection)
 
                 myDataAdapter.Fill(myDataSet)
                 ' Create the UpdateCommand.
-                myDataAdapter.UpdateCommand = New OleDbCommand("UPDATE [sam4q poll] SET [Last Poll]=@LastPoll,[Last Poll Received]=@LastPollReceived,[Cell Info]=@CellInfo,[Network Carrier]=@NetworkCarrier,[RAT]=@RAT,[Band]=@Band,[Cell ID]=@CellID,[PCID or LAC]=@PCIDorLAC,[RSRP or RSCP]=@RSRPorRSCP,[RSRQ or EICO]=@RSRQorEICO,[RSSI]=@RSSI" _
+                myDataAdapter.UpdateCommand = New OleDbCommand("UPDATE [" & ModemPollTable & "] SET [Last Poll]=@LastPoll,[Last Poll Received]=@LastPollReceived,[Cell Info]=@CellInfo,[Network Carrier]=@NetworkCarrier,[RAT]=@RAT,[Band]=@Band,[Cell ID]=@CellID,[PCID or LAC]=@PCIDorLAC,[RSRP or RSCP]=@RSRPorRSCP,[RSRQ or EICO]=@RSRQorEICO,[RSSI]=@RSSI" _
                     & " WHERE [IP Address] = @IPAddress", myConnection)
 
                 ' Add the parameters for the UpdateCommand.
@@ -540,8 +543,6 @@ Partial Public Class frmPoll
                         If xtxstr(1) = ChrW(34) & "WCDMA" & ChrW(34) Then
 
 
-                            ' This value is also read by the LTE branch below, so it is not reset
-                            ' between rows.
                             dbSRSSI = Val(xtxstr(6))
                             If dbSRSSI = 65535 Then
                             Else
@@ -589,10 +590,10 @@ Partial Public Class frmPoll
                             ' The channel number picks the band label. Ranges do not overlap, so
                             ' at most one assignment applies.
                             dbearfcn = Val(xtxstr(7))
-                            If dbSRSSI = 65535 Then
+                            If dbearfcn = 65535 Then
                             Else
 
-                                dbband = Str(dbSRSSI / 5)
+                                dbband = Str(dbearfcn / 5)
                             End If
                             If dbearfcn >= 0 And dbearfcn <= 599 Then
                                 dbband = "2100MHz"
@@ -628,7 +629,7 @@ Partial Public Class frmPoll
                                     If xtxstr(4) = "03" Then
                                         dbnetcarrier = "Vodafone"
                                     Else
-                                        dbnetcarrier = "Unkown"
+                                        dbnetcarrier = "Unknown"
                                     End If
                                 End If
                             End If
@@ -697,6 +698,8 @@ Partial Public Class frmPoll
         ' below about 35,791 minutes.
         Timer2.Interval = Val(TxtPollPeriod.Text) * 60 * 1000
         Poll_Databse()
+        ' Stop, pressed while the poll ran, has already left the polling state.
+        If Not CmdStopPoll.Enabled Then Exit Sub
         PollStatusStrip.Text = "Poll idle state..."
         ToolStripStatusLabel2.Visible = True
         NextPollStatusStrip.Text = (Now.AddMinutes(Val(TxtPollPeriod.Text))).ToLocalTime

@@ -83,11 +83,12 @@ Partial Public Class frmSystemSetup
     Private Sub CmdBrowseDataSource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdBrowseDataSource.Click
         On Error Resume Next
         OpenFileOpen.Title = "Access DataBase File"
-        OpenFileOpen.InitialDirectory = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "DataBaseFileName", Nothing)
+        OpenFileOpen.InitialDirectory = IO.Path.GetDirectoryName(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAMTerminal", "DataBaseFileName", Nothing))
         OpenFileOpen.Filter = "Access files (*.accdb)|*.accdb|Old Access (*.mdb)|*.mdb|All Files (*.*)|*.*"
         Do
             OpenFileOpen.FileName = ""
-            OpenFileOpen.ShowDialog()
+            ' A cancelled dialog leaves the stored database settings as they are.
+            If OpenFileOpen.ShowDialog() <> DialogResult.OK Then Exit Do
             If Err.Number = 2 Then
                 MsgBox(ErrorToString, MsgBoxStyle.Exclamation)
                 Err.Clear()

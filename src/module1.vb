@@ -57,6 +57,7 @@ Module module1
                 conn.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                conn.Close()
             End Try
         Else
 
@@ -99,6 +100,7 @@ Module module1
                 conn.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                conn.Close()
             End Try
         Else
             MsgBox("Invalid IP " & ip, MsgBoxStyle.Exclamation, "Load credendial from " & VariableSettingsTable)
@@ -125,9 +127,9 @@ Module module1
         Next i
     End Function
     Public Sub delay1(ByRef interval As Int16)
-        Dim StartingTime As ULong
-        StartingTime = DateAndTime.Timer + interval
-        Do While StartingTime > DateAndTime.Timer
+        Dim StartingTime As Date
+        StartingTime = Date.UtcNow.AddSeconds(interval)
+        Do While StartingTime > Date.UtcNow
             Application.DoEvents()
         Loop
     End Sub
@@ -208,8 +210,8 @@ Module module1
 
         Dim rect As Rectangle = Screen.GetBounds(TheForm)
 
-        TheForm.Left = CInt((rect.Width - TheForm.Width) / 2)
-        TheForm.Top = CInt((rect.Height - TheForm.Height) / 2)
+        TheForm.Left = rect.Left + CInt((rect.Width - TheForm.Width) / 2)
+        TheForm.Top = rect.Top + CInt((rect.Height - TheForm.Height) / 2)
 
     End Sub
     Public Function DrawCSQ(ByVal frm As Form, ByVal signal As Integer) As Boolean
@@ -226,6 +228,8 @@ Module module1
                 .DrawLine(myPen, 40 + i * CSQStep, 580, 40 + i * CSQStep, 580 - i * CSQStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Function DrawRSSI(ByVal frm As Form, ByVal signal As Integer) As Boolean
@@ -244,6 +248,8 @@ Module module1
                 .DrawLine(myPen, 40 + i * RSSIStep, 580, 40 + i * RSSIStep, 580 - i * RSSIStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Function DrawRSSI(ByVal frm As Form, ByVal signal As Integer, ByVal y As Integer, ByVal x As Integer) As Boolean
@@ -262,6 +268,8 @@ Module module1
                 .DrawLine(myPen, 40 + x + i * RSSIStep, 580 - y, 40 + x + i * RSSIStep, 580 - y - i * RSSIStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Function DrawRSCP(ByVal frm As Form, ByVal signal As Integer) As Boolean
@@ -281,6 +289,8 @@ Module module1
                 .DrawLine(myPen, 40 + i * RSCPStep, 580, 40 + i * RSCPStep, 580 - i * RSCPStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Function DrawRSCP(ByVal frm As Form, ByVal signal As Integer, ByVal y As Integer, ByVal x As Integer) As Boolean
@@ -300,6 +310,8 @@ Module module1
                 .DrawLine(myPen, 40 + x + i * RSCPStep, 580 - y, 40 + x + i * RSCPStep, 580 - y - i * RSCPStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
 
@@ -321,6 +333,8 @@ Module module1
                 .DrawLine(myPen, 40 + i * RSRPStep, 580, 40 + i * RSRPStep, 580 - i * RSRPStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Function DrawRSRP(ByVal frm As Form, ByVal signal As Integer, ByVal y As Integer, ByVal x As Integer) As Boolean
@@ -340,6 +354,8 @@ Module module1
                 .DrawLine(myPen, 40 + x + i * LTERSRPStep, 580 - y, 40 + x + i * LTERSRPStep, 580 - y - i * LTERSRPStep)
             End With
         Next
+        myPen.Dispose()
+        formGraphics.Dispose()
         Return True
     End Function
     Public Sub K_encipher(ByRef y As UInt32, ByRef z As UInt32, ByRef password As String)
@@ -432,10 +448,10 @@ Module module1
         crctemp = CInt(CRC16B(midstr))
         crc1 = CByte(crctemp Mod &H100)
         crc2 = CByte((crctemp \ &H100) Mod &H100)
-        t1 = CUInt(Asc(Mid(midstr, 1, 1)) * &H1000000 + Asc(Mid(midstr, 2, 1)) * &H10000 + Asc(Mid(midstr, 3, 1)) * &H100 + Asc(Mid(midstr, 4, 1)))
-        t2 = CUInt(Asc(Mid(midstr, 5, 1)) * &H1000000 + Asc(Mid(midstr, 6, 1)) * &H10000 + Asc(Mid(midstr, 7, 1)) * &H100 + Asc(Mid(midstr, 8, 1)))
-        t3 = CUInt(Asc(Mid(midstr, 9, 1)) * &H1000000 + Asc(Mid(midstr, 10, 1)) * &H10000 + Asc(Mid(midstr, 11, 1)) * &H100 + Asc(Mid(midstr, 12, 1)))
-        t4 = CUInt(Asc(Mid(midstr, 13, 1)) * &H1000000 + Asc(Mid(midstr, 14, 1)) * &H10000 + Asc(Mid(midstr, 15, 1)) * &H100 + Asc(Mid(midstr, 16, 1)))
+        t1 = CUInt(Asc(Mid(midstr, 1, 1)) * &H1000000L + Asc(Mid(midstr, 2, 1)) * &H10000 + Asc(Mid(midstr, 3, 1)) * &H100 + Asc(Mid(midstr, 4, 1)))
+        t2 = CUInt(Asc(Mid(midstr, 5, 1)) * &H1000000L + Asc(Mid(midstr, 6, 1)) * &H10000 + Asc(Mid(midstr, 7, 1)) * &H100 + Asc(Mid(midstr, 8, 1)))
+        t3 = CUInt(Asc(Mid(midstr, 9, 1)) * &H1000000L + Asc(Mid(midstr, 10, 1)) * &H10000 + Asc(Mid(midstr, 11, 1)) * &H100 + Asc(Mid(midstr, 12, 1)))
+        t4 = CUInt(Asc(Mid(midstr, 13, 1)) * &H1000000L + Asc(Mid(midstr, 14, 1)) * &H10000 + Asc(Mid(midstr, 15, 1)) * &H100 + Asc(Mid(midstr, 16, 1)))
 
         K_encipher(t1, t2, enkey)
         K_encipher(t3, t4, enkey)
@@ -533,7 +549,7 @@ Module module1
         If strValue.Trim() = "" Then
             Return "NULL"
         Else
-            Return "'" & strValue.Trim() & "'"
+            Return "'" & strValue.Trim().Replace("'", "''") & "'"
         End If
 
     End Function

@@ -58,6 +58,15 @@ Public Class ATCommandTests
         at.CmdDisconnectTCP.PerformClick()
         Assert.True(WaitFor(Function() at.CmdConnectTCP.Visible))
         Assert.Equal(" Not Connect ", at.StatusStripTCP.Text)
+
+        ' A send that fails (the port is closed) is reported, and Send can be used again.
+        sam.CmdClose.PerformClick()
+        at.RadioButtonCOM.Checked = True
+        Using boxes As New MessageBoxes
+            at.CmdSend.PerformClick()
+            Assert.True(WaitFor(Function() boxes.Seen.Count = 1))
+        End Using
+        Assert.True(at.CmdSend.Enabled)
         at.Close()
         sam.Close()
     End Sub

@@ -20,11 +20,15 @@ Public Class DatabaseTests
         Registry.SetValue(KEY, "ModemPollTable", "sam4q poll")
     End Sub
 
-    Private Shared Function Row(ip As String) As String
-        Dim query = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sqlite3", DB & " ""SELECT * FROM [sam4q poll] WHERE [IP Address]='" & ip & "'""") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+    Private Shared Function Sqlite(sql As String) As String
+        Dim query = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sqlite3", DB & " """ & sql & """") With {.RedirectStandardOutput = True, .UseShellExecute = False})
         Dim text = query.StandardOutput.ReadToEnd()
         query.WaitForExit()
         Return text.Trim()
+    End Function
+
+    Private Shared Function Row(ip As String, Optional table As String = "sam4q poll") As String
+        Return Sqlite("SELECT * FROM [" & table & "] WHERE [IP Address]='" & ip & "'")
     End Function
 
     <Fact>
@@ -48,24 +52,58 @@ Public Class DatabaseTests
         poll.CmdPollModem.PerformClick()
         Assert.True(WaitFor(Function() Forms.frmSam.TxtTerm.Text.Contains("+QENG: ""servingcell"",""NOCONN"",""LTE""")))
         Assert.False(IO.File.Exists(DB) AndAlso New IO.FileInfo(DB).Length > 0)
+
+        ' Later polls share the one pending receive: a burst of datagrams arrives whole and in order.
+        poll.CmdPollModem.PerformClick()
+        poll.CmdPollModem.PerformClick()
+        Dim burst = String.Concat(Enumerable.Range(1, 40).Select(Function(i) "L" & i & vbCrLf))
+        Using unit As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.6"), 0))
+            For i = 1 To 40
+                Dim datagram = Text.Encoding.ASCII.GetBytes("L" & i & vbCrLf)
+                unit.Send(datagram, datagram.Length, New Net.IPEndPoint(Net.IPAddress.Loopback, 22222))
+            Next
+        End Using
+        WaitFor(Function() Forms.frmSam.TxtTerm.Text.Contains("L40" & vbCrLf))
+        Assert.Contains(burst, Forms.frmSam.TxtTerm.Text)
         poll.Close()
     End Sub
 
     <Fact>
     Public Sub StartPolling_WritesEveryRow_AUnitThatDoesNotAnswerKeepsOnlyLastPoll_StopEnds()
+        ' The poll table is the one set, here under another name.
+        Sqlite("ALTER TABLE [sam4q poll] RENAME TO [depot poll]")
+        Registry.SetValue(KEY, "ModemPollTable", "depot poll")
         Dim poll = Forms.frmPoll
         poll.Show()
-        poll.CmdStartPoll.PerformClick()
-        Assert.True(WaitFor(Function() poll.NextPollStatusStrip.Visible, 60000))
-        Assert.Contains("|Telstra|LTE|", Row("127.0.0.2"))
-        Assert.Contains("|Telstra|WCDMA|", Row("127.0.0.4"))
-        Dim silent = Row("127.0.0.9").Split("|"c)
+        Using boxes As New MessageBoxes
+            poll.CmdStartPoll.PerformClick()
+            Assert.True(WaitFor(Function() poll.NextPollStatusStrip.Visible, 60000))
+            Assert.Empty(boxes.Seen)
+        End Using
+        Assert.Contains("|Telstra|LTE|", Row("127.0.0.2", "depot poll"))
+        Assert.Contains("|Telstra|WCDMA|", Row("127.0.0.4", "depot poll"))
+        Dim silent = Row("127.0.0.9", "depot poll").Split("|"c)
         Assert.NotEqual("", silent(1))
         Assert.True(silent.Skip(2).All(Function(f) f = ""))
         Assert.True(Date.Parse(poll.NextPollStatusStrip.Text) > Now.AddMinutes(1000))
         poll.CmdStopPoll.PerformClick()
         Assert.False(poll.Timer2.Enabled)
         Assert.True(poll.CmdStartPoll.Visible AndAlso poll.CmdPollModem.Enabled)
+
+        ' Stop pressed while a poll waits for the unit that does not answer (polled first, as it
+        ' never answered) ends polling: no next poll.
+        Dim stopped = False
+        Using boxes As New MessageBoxes With {.OnTick = Sub()
+                                                             If Not stopped AndAlso poll.PollStatusStrip.Text.StartsWith("Polling 127.0.0.9") Then
+                                                                 stopped = True
+                                                                 poll.CmdStopPoll.PerformClick()
+                                                             End If
+                                                         End Sub}
+            poll.CmdStartPoll.PerformClick()
+            Assert.True(WaitFor(Function() stopped, 20000))
+        End Using
+        Assert.False(poll.Timer2.Enabled OrElse poll.NextPollStatusStrip.Visible)
+        Assert.Equal("Not in polling state...", poll.PollStatusStrip.Text)
         poll.Close()
     End Sub
 

@@ -132,8 +132,64 @@ Public Class FirmwareTests
         Assert.Null(Installed("127.0.0.2"))
         Assert.True(dota.CmdUpdate.Enabled)
         Assert.False(dota.CmdCancel.Enabled)
+
+        ' A login after the cancelled update waits for the unit's answers (success leaves LogIn off).
+        dota.RadioButtonUDP.Checked = True
+        dota.TxtSam_IP.Text = "127.0.0.2"
+        dota.TxtLoginUsername.Text = ""
+        dota.TxtLoginPassword.Text = ""
+        dota.CmdLogIn.PerformClick()
+        Assert.False(dota.CmdLogIn.Enabled)
+        Assert.True(WaitFor(Function() sam.TxtTerm.Text.Contains("$LOGIN: SUCCESSFUL")))
         dota.Close()
         sam.Close()
+    End Sub
+
+    ''' <summary>
+    ''' A unit at 127.0.0.6 that answers each frame first with the number of the block before it,
+    ''' followed by OK, and only the frame sent again with its own number. It keeps the number of
+    ''' every frame it gets.
+    ''' </summary>
+    Private Shared Function LateAckUnit(frames As List(Of Integer)) As Net.Sockets.UdpClient
+        Dim udp As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.6"), 22222))
+        Dim latin1 = Text.Encoding.GetEncoding(28591)
+        Dim serve As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Dim from As New Net.IPEndPoint(Net.IPAddress.Any, 0)
+                        Dim request = latin1.GetString(udp.Receive(from))
+                        Dim answer = "$INSTALLED DOWNLOAD" & vbCrLf
+                        If request.StartsWith("AT$GETSAMMEMMAP") Then
+                            answer = "$SAM4QMEMMAP: " & "00040000" & "00010000" & "00000100" & "00000000" & "00038000" & "00008000" & "V1" & vbCrLf & "OK" & vbCrLf
+                        ElseIf request.StartsWith("AT$DOWNLOADPROGRAM=") Then
+                            answer = "$FLASH SPACE OK" & vbCrLf
+                        ElseIf request.StartsWith("AT$PROGRAMDATA=") Then
+                            Dim block = AscW(request(request.IndexOf(vbCr) + 2))
+                            frames.Add(block)
+                            answer = "$ACK: " & If(frames.Where(Function(b) b = block).Count() = 1, block - 1, block) & vbCrLf & "OK" & vbCrLf
+                        End If
+                        udp.Send(latin1.GetBytes(answer), answer.Length, from)
+                    Loop
+                Catch
+                End Try
+            End Sub) With {.IsBackground = True}
+        serve.Start()
+        Return udp
+    End Function
+
+    <Fact>
+    Public Sub Update_AnAckForAnotherBlockIsNotTakenForThisOne()
+        MakeFirmware(300)
+        Dim frames As New List(Of Integer)
+        Using unit = LateAckUnit(frames)
+            Dim dota = OpenDota(128)
+            dota.RadioButtonUDP.Checked = True
+            dota.TxtSam_IP.Text = "127.0.0.6"
+            Assert.Equal({"Update successful"}, Update(dota, "127.0.0.6"))
+            Assert.Equal({1, 1, 2, 2, 3, 3}, frames)
+            dota.Close()
+        End Using
     End Sub
 
     Private Shared Function Invoke(dota As Object, name As String, ParamArray args As Object()) As Object
@@ -146,6 +202,10 @@ Public Class FirmwareTests
         Dim image = MakeFirmware(4096)
         Using boxes As New MessageBoxes
             Assert.True(Invoke(dota, "validate_file_sam", FIRMWARE))
+            ' A dot in a folder name is not the extension.
+            IO.Directory.CreateDirectory("/tmp/samterm/fw.d")
+            File.WriteAllBytes("/tmp/samterm/fw.d/fwtest.bin", image)
+            Assert.True(Invoke(dota, "validate_file_sam", "/tmp/samterm/fw.d/fwtest.bin"))
             Dim bad = Sub(name As String, data As Byte())
                           File.WriteAllBytes("/tmp/samterm/" & name, data)
                           Assert.False(Invoke(dota, "validate_file_sam", "/tmp/samterm/" & name))

@@ -66,4 +66,24 @@ Public Class MainWindowTests
         Assert.Equal("False", Registry.GetValue(KEY, "ChkBoxAccessDataBase", ""))
         setup.Close()
     End Sub
+
+    <Fact>
+    Public Sub SystemSetup_BrowseCancelledKeepsTheDatabaseSettings()
+        Registry.SetValue(KEY, "ChkBoxAccessDataBase", "True")
+        Registry.SetValue(KEY, "DataBaseFileName", "/tmp/samterm/units.db")
+        Registry.SetValue(KEY, "ModemPollTable", "depot poll")
+        Dim setup = Forms.frmSystemSetup
+        setup.Show()
+        Using dialogs As New MessageBoxes With {.OnTick = Sub()
+                                                              For Each f In Application.OpenForms.Cast(Of Form).Where(Function(d) d.GetType().Name = "DialogForm").ToList()
+                                                                  f.Close()
+                                                              Next
+                                                          End Sub}
+            setup.CmdBrowseDataSource.PerformClick()
+        End Using
+        Assert.Equal("/tmp/samterm/units.db", Registry.GetValue(KEY, "DataBaseFileName", ""))
+        Assert.Equal("depot poll", Registry.GetValue(KEY, "ModemPollTable", ""))
+        setup.Close()
+        Global.SAMTERMINAL.module1.DataBaseEnable = False
+    End Sub
 End Class

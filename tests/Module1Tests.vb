@@ -30,5 +30,8 @@ Public Class Module1Tests
         Dim enc As String = encrypt_datalen16("pass1234", "admin")
         Assert.Equal(40, enc.Length)
         Assert.Equal("pass1234" & New String(Chr(0), 8), decrypt_datalen16(enc, "admin"))
+        ' A character of code 128 or more first in a 4-byte word.
+        Dim high As String = Chr(233) & "pw1" & Chr(200) & "abc"
+        Assert.Equal(high & New String(Chr(0), 8), decrypt_datalen16(encrypt_datalen16(high, "admin"), "admin"))
     End Sub
 End Class

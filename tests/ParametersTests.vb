@@ -69,7 +69,7 @@ Public Class ParametersTests
         ' A login change: the unit then asks for the new password, and LogIn with it works.
         p.ChkLogin.Checked = True
         p.TxtNewLoginUsername.Text = "tech"
-        p.TxtNewLoginPassword.Text = "pw1"
+        p.TxtNewLoginPassword.Text = Chr(233) & "pw1"
         p.TxtLoginPassword.Text = ""
         Click(p.CmdUpdate)
         Forms.frmSam.TxtTerm.Text = ""
@@ -77,7 +77,7 @@ Public Class ParametersTests
         Assert.Contains("Required Login", Forms.frmSam.TxtTerm.Text)
         p.TabControl1.SelectedTab = p.TabPage2
         p.TxtLoginUsername.Text = "tech"
-        p.TxtLoginPassword.Text = "pw1"
+        p.TxtLoginPassword.Text = Chr(233) & "pw1"
         Click(p.CmdLogIn)
         Assert.True(WaitFor(Function() Forms.frmSam.TxtTerm.Text.Contains("$LOGIN: SUCCESSFUL")))
         p.TxtSam_APN.Text = ""
@@ -125,6 +125,13 @@ Public Class ParametersTests
     Public Sub Sms_ReadsParametersAndChecksNumberAndLength()
         Dim sam = OpenMain(SERIAL2)
         Dim p = OpenParameters()
+        ' A send that fails (the port is closed) is reported, and Send can be used again.
+        sam.CmdClose.PerformClick()
+        p.txtSend.Text = "AT"
+        Assert.Single(Click(p.CmdSend))
+        Assert.True(p.CmdSend.Enabled)
+        sam.CmdOpen.PerformClick()
+
         p.RadioButtonSMS.Checked = True
         p.TxtSam_Phoneno.Text = "041234"
         Assert.Equal({"Invalid phone number!"}, Click(p.CmdRead))
@@ -139,7 +146,20 @@ Public Class ParametersTests
         p.TxtSam_APN.Text = ""
         Click(p.CmdRead)
         Assert.Equal("sms.apn", p.TxtSam_APN.Text)
-        p.Close()
+
+        ' Exit pressed before the message goes out (the modem has answered AT+CMGF): no SMS is sent.
+        sam.TxtTerm.Text = ""
+        Using boxes As New MessageBoxes With {.OnTick = Sub()
+                                                             If Not p.IsDisposed AndAlso sam.TxtTerm.Text.Contains("OK") Then p.CmdExit.PerformClick()
+                                                         End Sub}
+            p.CmdUpdate.PerformClick()
+            Pump(1500)
+        End Using
+        Assert.True(p.IsDisposed)
+        Assert.DoesNotContain("+CMGS:", sam.TxtTerm.Text)
+        ' Ends the message the modem still waits for, and takes its answer off the line.
+        sam.SamSerialPort.Write(ChrW(26))
+        Assert.True(WaitFor(Function() sam.TxtTerm.Text.Contains("+CMT:")))
         sam.Close()
     End Sub
 End Class
