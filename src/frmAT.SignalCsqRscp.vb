@@ -8,12 +8,6 @@ Imports System.Threading
 Partial Public Class frmAT
     Inherits System.Windows.Forms.Form
 
-#Region "Asynchronous TCP variables"
-#Disable Warning IDE1006 ' Naming Styles
-#Enable Warning IDE1006 ' Naming Styles
-#End Region
-
-
 #Region "        Signal meter CSQ"
     Private Sub get_CSQ_signal()
         Dim rcvstring As String

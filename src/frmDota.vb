@@ -118,7 +118,6 @@ Public Class frmDota
         StatusStripCSD.Text = " Not connect"
         StatusStripTCP.Text = " Not connect"
     End Sub
-    '== INSTRUCTION MODULE 1&2
     Private Sub CmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdUpdate.Click
 
         ' Buttons are locked for the whole update. Every early exit below restores them itself.
@@ -1612,7 +1611,6 @@ Public Class frmDota
     Private Sub frmDota_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         MyBase.Dispose()
     End Sub
-    '== INSTRUCTION MODULE 7
     Private Sub CmdLogIn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdLogIn.Click
         Dim response As String
         Dim lockword1, lockword2 As String

@@ -1,11 +1,6 @@
 Partial Public Class frmFullParameters
     Inherits Form
 
-
-#Region "Thread Safe Controls Delegates"
-
-#End Region
-
     '=====================================================================
     'CONVERSION
 

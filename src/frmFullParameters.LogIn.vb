@@ -1,7 +1,3 @@
-#Region " Imports "
-
-#End Region
-
 Partial Public Class frmFullParameters
     Inherits System.Windows.Forms.Form
 
