@@ -308,7 +308,7 @@ OnError:
                     u = CUInt(CLng(k))
                     h = Mid(h, InStr(h, ",") + 1)
                     l = Mid(h, 1)
-                    l = l.TrimEnd(Chr(13), Chr(10))
+                    l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' The second field is not shortened, so it must already be within the UInt32
                     ' range or CUInt throws an OverflowException.
                     v = CUInt(CLng(l))
@@ -351,7 +351,7 @@ OnError:
                 u = CUInt(CLng(k))
                 h = Mid(h, InStr(h, ",") + 1)
                 l = Mid(h, 1)
-                l = l.TrimEnd(Chr(13), Chr(10))
+                l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 v = CUInt(CLng(l))
 
                 K_encipher(v, u, TxtLoginPassword.Text)
@@ -376,7 +376,7 @@ OnError:
                 u = CUInt(CLng(k))
                 h = Mid(h, InStr(h, ",") + 1)
                 l = Mid(h, 1)
-                l = l.TrimEnd(Chr(13), Chr(10))
+                l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 v = CUInt(CLng(l))
 
                 K_encipher(v, u, TxtLoginPassword.Text)
@@ -425,7 +425,7 @@ OnError:
                             u = CUInt(CLng(k))
                             h = Mid(h, InStr(h, ",") + 1)
                             l = Mid(h, 1)
-                            l = l.TrimEnd(Chr(13), Chr(10))
+                            l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
                             v = CUInt(CLng(l))
                             K_encipher(v, u, TxtLoginPassword.Text)
                             i = "AT$LOGIN=2," + v.ToString + "," + u.ToString + "," + TxtLoginUsername.Text
@@ -484,7 +484,7 @@ LogInError:
                     s = Mid$(s, Len(response) + 1)
                     ' Lines are split on LF and must also contain CR. Otherwise Mid gets length -1
                     ' and throws.
-                    asktemp = Mid$(s, 1, InStr(s, Chr(13), CompareMethod.Binary) - 1)
+                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
                     tn1 = True
                 End If
                 If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then
@@ -515,7 +515,7 @@ LogInError:
                 ' before OK or ERROR wins. With minimumlen 3, "OK\r\n" (4 chars) itself becomes
                 ' "OK".
                 If Len(s) >= minimumlen Then
-                    asktemp = Mid$(s, 1, InStr(s, Chr(13), CompareMethod.Binary) - 1)
+                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
                 End If
                 If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then
                     tn1 = True
@@ -553,7 +553,7 @@ LogInError:
                 PSDInbuff = Mid$(PSDInbuff, InStr(PSDInbuff, vbLf, CompareMethod.Binary) + 1)
                 If StrComp(Mid$(s, 1, Len(response)), response, CompareMethod.Text) = 0 Then
                     s = Mid$(s, Len(response) + 1)
-                    asktemp = Mid$(s, 1, InStr(s, Chr(13), CompareMethod.Binary) - 1)
+                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
                     tn1 = True
                 End If
                 If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then

@@ -25,9 +25,9 @@ Partial Public Class frmAT
             ' the form responsive and lets pending messages run meanwhile.
             Do While (Not idle) And (timer100ms <> 0)
                 Application.DoEvents()
-                If InStr(UARTInbuff, Chr(10)) Then ' If end of line
-                    rcvstring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                If InStr(UARTInbuff, vbLf) Then ' If end of line
+                    rcvstring = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
                     ' CompareMethod.Text makes this match case-insensitive. A "+CSQ" line arriving
                     ' after "OK" in the same pass is still parsed.
                     If StrComp(Mid(rcvstring, 1, 2), "OK", CompareMethod.Text) = 0 Then idle = True
@@ -59,7 +59,7 @@ Partial Public Class frmAT
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, _
                                         0, _
                                         READ_BUFFER_SIZE, _
-                                        0, _
+                                        SocketFlags.None, _
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
                                         Nothing) : UDPReceiving = True
@@ -73,9 +73,9 @@ Partial Public Class frmAT
             idle = False
             Do While (Not idle) And (timer100ms <> 0)
                 Application.DoEvents()
-                If InStr(PSDInbuff, Chr(10)) Then ' If end of line
-                    rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                    PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+                If InStr(PSDInbuff, vbLf) Then ' If end of line
+                    rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                    PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                     If StrComp(Mid(rcvstring, 1, 2), "OK", CompareMethod.Text) = 0 Then idle = True
                     If StrComp(Mid(rcvstring, 1, 6), "+CSQ: ", CompareMethod.Text) = 0 Then
                         If Mid(rcvstring, 8, 1) = "," Then
@@ -101,9 +101,9 @@ Partial Public Class frmAT
                 idle = False
                 Do While (Not idle) And (timer100ms <> 0) 'wait for reply
                     Application.DoEvents()
-                    If InStr(PSDInbuff, Chr(10)) Then ' If end of line
-                        rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                        PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+                    If InStr(PSDInbuff, vbLf) Then ' If end of line
+                        rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                        PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                         If StrComp(Mid(rcvstring, 1, 2), "OK", CompareMethod.Text) = 0 Then idle = True
                         If StrComp(Mid(rcvstring, 1, 6), "+CSQ: ", CompareMethod.Text) = 0 Then
                             If Mid(rcvstring, 8, 1) = "," Then
@@ -169,7 +169,7 @@ Partial Public Class frmAT
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, _
                                         0, _
                                         READ_BUFFER_SIZE, _
-                                        0, _
+                                        SocketFlags.None, _
                                         RemoteUDPEndPoint, _
                                         AddressOf UDPStreamReceiver, _
                                         Nothing) : UDPReceiving = True
@@ -188,12 +188,12 @@ Partial Public Class frmAT
         Do While (Not (idle Or (timer100ms = 0))) 'wait for reply
             Application.DoEvents()
             rcvstring = ""
-            If InStr(UARTInbuff, Chr(10)) Then ' If end of line
-                rcvstring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
-            ElseIf InStr(PSDInbuff, Chr(10)) Then ' If end of line
-                rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) Then ' If end of line
+                rcvstring = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
+            ElseIf InStr(PSDInbuff, vbLf) Then ' If end of line
+                rcvstring = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
             End If
             If Len(rcvstring) > 0 Then
                 btoprocess = ""

@@ -390,14 +390,14 @@ Partial Public Class frmAT
                 NetNameStr = ""
                 If StrComp(Mid(SBuf, 1, 7), "+QENG: ", vbTextCompare) = 0 Then
                     ' "+QENG: " is 7 characters, so fields start at character 8. Fields keep their
-                    ' quotes, hence the Chr(34) in the compares.
+                    ' quotes, hence the ControlChars.Quote in the compares.
                     Values = Split(Mid(SBuf, 8), ",")
                     ' Only the NOCONN and LIMSRV states are parsed. Any other state falls to the
                     ' SEARCH check below.
-                    If Values(1) = Chr(34) & "NOCONN" & Chr(34) Or Values(1) = Chr(34) & "LIMSRV" & Chr(34) Then
+                    If Values(1) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or Values(1) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
 
                         BandStr = ""
-                        If Values(2) = Chr(34) & "WCDMA" & Chr(34) Then
+                        If Values(2) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
                             ' c remembers the last technology shown, 3 for WCDMA and 4 for the LTE
                             ' family. The form is repainted only when it changes, not on every
                             ' reply.
@@ -474,7 +474,7 @@ Partial Public Class frmAT
                             DrawRSCP(Me, RSCP, VScrollBar1.Value, 240 - HScrollBar1.Value)
                         End If
                         ' LTE and the CAT-M and CAT-NB variants all use the same field layout.
-                        If Values(2) = Chr(34) & "LTE" & Chr(34) Or Values(2) = Chr(34) & "CAT-M" & Chr(34) Or Values(2) = Chr(34) & "CAT-M1" & Chr(34) Or Values(2) = Chr(34) & "CAT-NB1" & Chr(34) Or Values(2) = Chr(34) & "CAT-NB" & Chr(34) Then
+                        If Values(2) = ControlChars.Quote & "LTE" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-M" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-M1" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-NB1" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-NB" & ControlChars.Quote Then
                             If c <> 4 Then
                                 Me.Refresh()
                                 c = 4

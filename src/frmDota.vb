@@ -146,7 +146,7 @@ Public Class frmDota
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before any command is sent, so the first UDP reply reaches
             ' PSDInbuff.
-            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
+            If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
         End If
 
         ' An empty file box opens the Browse dialog before validation.
@@ -317,7 +317,7 @@ Public Class frmDota
                                         Asc(Mid$(buff, 3, 1)) * &H10000 + Asc(Mid$(buff, 4, 1)) * &H1000000
             ' The stack pointer must fall strictly inside the 32 KB RAM (MCU_RAM_SIZE) above
             ' &H20000000.
-            If (programAddr > &H20000000) And (programAddr < &H20008000) Then
+            If (programAddr > &H20000000) And (programAddr < &H20000000 + MCU_RAM_SIZE) Then
                 Dim programCounter As ULong = Asc(Mid$(buff, 5, 1)) + Asc(Mid$(buff, 6, 1)) * &H100 + _
                                               Asc(Mid$(buff, 7, 1)) * &H10000 + Asc(Mid$(buff, 8, 1)) * &H1000000
                 ' The reset vector must point strictly inside the loaded range. Address &H4000
@@ -412,7 +412,7 @@ Public Class frmDota
             Dim programAddr As ULong = CULng(Asc(Mid$(buff, 1, 1)) + Asc(Mid$(buff, 2, 1)) * &H100 + Asc(Mid$(buff, 3, 1)) * &H10000 + Asc(Mid$(buff, 4, 1)) * &H1000000)
             ' The stack pointer must lie strictly inside the 64 KB RAM window that starts at
             ' &H20000000.
-            If (programAddr > &H20000000) And (programAddr < &H20010000) Then
+            If (programAddr > &H20000000) And (programAddr < &H20000000 + SAM3SD8_RAM_SIZE) Then
                 'Program Counter(Reset Value)
                 Dim programCounter As ULong = CULng(Asc(Mid$(buff, 5, 1)) + Asc(Mid$(buff, 6, 1)) * &H100 + Asc(Mid$(buff, 7, 1)) * &H10000 + Asc(Mid$(buff, 8, 1)) * &H1000000)
                 ' FileSize is 0, so the reset vector must be non-zero and below SAM3SD8_FLASH_ADDR
@@ -1039,7 +1039,7 @@ Public Class frmDota
             ' Encoding.ASCII turns bytes above 127 into "?".
             RaiseEvent LineReceived(DATA) 'Raise an event to update the display
             'Start a new read request
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
         Catch ex As Exception
             UDPReceiving = False
@@ -1106,7 +1106,7 @@ Public Class frmDota
         Try
             TCPClientSocket.EndConnect(ar) 'Sucessfully connect
 
-            TCPClientSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteTCPEndPoint, AddressOf TCPStreamReceiver, Nothing)
+            TCPClientSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteTCPEndPoint, AddressOf TCPStreamReceiver, Nothing)
             If CmdConnectTCP.InvokeRequired Then
                 CmdConnectTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
             Else
@@ -1157,7 +1157,7 @@ Public Class frmDota
                 DATA = System.Text.Encoding.ASCII.GetString(readBuffer, 0, NumIPBytes)
                 RaiseEvent LineReceived(DATA) 'Raise an event to update the display
                 'Start a new read request
-                TCPClientSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteTCPEndPoint, AddressOf TCPStreamReceiver, Nothing)
+                TCPClientSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteTCPEndPoint, AddressOf TCPStreamReceiver, Nothing)
             Else
                 'server closed
                 DATA = ""
@@ -1788,7 +1788,7 @@ Public Class frmDota
         Dim flag As Boolean = False
         While Not (flag) And Not timer100ms = 0 And CancelSend = False
             System.Windows.Forms.Application.DoEvents()
-            If InStr(PSDInbuff, Chr(10)) <> 0 Then
+            If InStr(PSDInbuff, vbLf) <> 0 Then
                 buff = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                 If StrComp(Mid(buff, 1, Len(response)), response, CompareMethod.Text) = 0 Then
@@ -1810,7 +1810,7 @@ Public Class frmDota
         ' The endpoint is rebuilt from TxtSam_IP and a receive is posted before sending, so the
         ' reply is caught even when no update has run yet.
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
+        If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
 
         PSDInbuff = ""
         UDPSocket.SendTo(mac, 0, mac.Length, SocketFlags.None, RemoteUDPEndPoint)
@@ -1819,7 +1819,7 @@ Public Class frmDota
         Dim flag As Boolean = False
         While Not (flag) And Not timer100ms = 0 And CancelSend = False
             System.Windows.Forms.Application.DoEvents()
-            If InStr(PSDInbuff, Chr(10)) <> 0 Then
+            If InStr(PSDInbuff, vbLf) <> 0 Then
                 buff = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                 If StrComp(Mid(buff, 1, Len(response)), response, CompareMethod.Text) = 0 Then

@@ -426,7 +426,7 @@ Partial Public Class frmFullParameters
 
             ' The next receive is armed only after the event handlers return. An exception before
             ' this point ends the receive loop, and the next command arms a new one.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
         Catch ex As Exception
             UDPReceiving = False

@@ -23,40 +23,40 @@ Partial Public Class frmFullParameters
             System.Windows.Forms.Application.DoEvents()
             ' If the buffer holds no line feed yet, nothing is taken from it and the loop just
             ' cycles.
-            If InStr(parameters, Chr(10)) Then
+            If InStr(parameters, vbLf) Then
 
                 ' The line keeps its trailing LF (and any CR before it), so each value below is
                 ' cut out with TrimEnd.
-                line = Mid(parameters, 1, InStr(parameters, Chr(10)))
+                line = Mid(parameters, 1, InStr(parameters, vbLf))
                 ' Removes the line just taken, including its LF, from the front of the buffer.
-                parameters = Mid(parameters, InStr(parameters, Chr(10)) + 1)
+                parameters = Mid(parameters, InStr(parameters, vbLf) + 1)
 
-                ' Compare mode 1 is a text compare, so all the prefix matches ignore case. Each
-                ' prefix ends in ": ", so one line can match only one key. A +CMT: line sets the
+                ' CompareMethod.Text makes all the prefix matches ignore case. Each prefix ends in
+                ' ": ", so one line can match only one key. A +CMT: line sets the
                 ' counter to 200, so the loop keeps running.
-                If StrComp(Mid(line, 1, 5), "+CMT:", 1) = 0 Then
+                If StrComp(Mid(line, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then
                     timer100ms = 200
                 End If
 
-                If StrComp(Mid(line, 1, 5), "APN: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 5), "APN: ", CompareMethod.Text) = 0 Then
                     TxtSam_APN.Text = Mid(line, 6).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "USERNAME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "USERNAME: ", CompareMethod.Text) = 0 Then
                     TxtSam_Username.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "PASSWORD: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "PASSWORD: ", CompareMethod.Text) = 0 Then
                     TxtSam_Password.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "LTCPPORT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "LTCPPORT: ", CompareMethod.Text) = 0 Then
                     TxtSam_LTCPPort.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 8), "RTCPIP: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "RTCPIP: ", CompareMethod.Text) = 0 Then
                     TxtSam_RTCPIP.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "RTCPPORT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "RTCPPORT: ", CompareMethod.Text) = 0 Then
                     TxtSam_RTCPPort.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 9), "TCPMODE: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "TCPMODE: ", CompareMethod.Text) = 0 Then
                     Thost = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     If Thost = "0" Then
                         RadioButtonTCPServer.Checked = True
@@ -66,45 +66,45 @@ Partial Public Class frmFullParameters
                     End If
                 End If
 
-                If StrComp(Mid(line, 1, 10), "LUDPPORT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "LUDPPORT: ", CompareMethod.Text) = 0 Then
                     TxtSam_LUDPPort.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 8), "RUDPIP: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "RUDPIP: ", CompareMethod.Text) = 0 Then
                     TxtSam_RUDPIP.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "RUDPPORT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "RUDPPORT: ", CompareMethod.Text) = 0 Then
                     TxtSam_RUDPPort.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 10), "BAUDRATE: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "BAUDRATE: ", CompareMethod.Text) = 0 Then
                     CboSam_Baudrate.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 9), "DATALEN: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "DATALEN: ", CompareMethod.Text) = 0 Then
                     CboSam_Datalen.Text = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 8), "PARITY: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "PARITY: ", CompareMethod.Text) = 0 Then
                     CboSam_Parity.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 8), "PINGIP: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "PINGIP: ", CompareMethod.Text) = 0 Then
                     TxtSam_PingIP.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "POLLPERIOD: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "POLLPERIOD: ", CompareMethod.Text) = 0 Then
                     TxtSam_PingPeriod.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 13), "RESETPERIOD: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "RESETPERIOD: ", CompareMethod.Text) = 0 Then
                     TxtSamPeriodicReset.Text = Mid(line, 14).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "SBREAKTIME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "SBREAKTIME: ", CompareMethod.Text) = 0 Then
                     TxtSam_SerialBreakTime.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "MBREAKTIME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "MBREAKTIME: ", CompareMethod.Text) = 0 Then
                     TxtSam_ModemBreakTime.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 9), "SAMMODE: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "SAMMODE: ", CompareMethod.Text) = 0 Then
                     PRX = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     If PRX = "0" Then
                         RadioButtonModem.Checked = True
@@ -123,7 +123,7 @@ Partial Public Class frmFullParameters
                     timer100ms = 0
                 End If
 
-                If StrComp(Mid(line, 1, 12), "DDNSENABLE: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "DDNSENABLE: ", CompareMethod.Text) = 0 Then
                     ' Only the single character after the prefix is read. Anything other than 0 or
                     ' 1 leaves the box as it was.
                     If Mid(line, 13, 1) = "0" Then
@@ -133,41 +133,41 @@ Partial Public Class frmFullParameters
                         ChkDDNS.Checked = True
                     End If
                 End If
-                If StrComp(Mid(line, 1, 12), "DDNSSERVER: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "DDNSSERVER: ", CompareMethod.Text) = 0 Then
                     CboDDNSServer.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "DDNSHOST: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "DDNSHOST: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSHost.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 14), "DDNSUSERNAME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 14), "DDNSUSERNAME: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSUsername.Text = Mid(line, 15).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 14), "DDNSPASSWORD: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 14), "DDNSPASSWORD: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSPassword.Text = Mid(line, 15).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "DDNSSTRING: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "DDNSSTRING: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSStr.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 10), "DDNSAUTH: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "DDNSAUTH: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSAuth.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 11), "DDNSAGENT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "DDNSAGENT: ", CompareMethod.Text) = 0 Then
                     TxtSam_DDNSAgent.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 8), "PDNSIP: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "PDNSIP: ", CompareMethod.Text) = 0 Then
                     TxtSam_PDNSIP.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 8), "SDNSIP: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "SDNSIP: ", CompareMethod.Text) = 0 Then
                     TxtSam_SDNSIP.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 8), "DNSTTL: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 8), "DNSTTL: ", CompareMethod.Text) = 0 Then
                     TxtSam_DNSTTL.Text = Mid(line, 9).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' Ends the loop the same way as SAMMODE. The remaining lines wait in
                     ' parameters.
                     timer100ms = 0
                 End If
 
-                If StrComp(Mid(line, 1, 9), "IPBLOCK: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "IPBLOCK: ", CompareMethod.Text) = 0 Then
                     If Mid(line, 10, 1) = "0" Then
                         ChkSenderIPs.Checked = False
                     End If
@@ -175,20 +175,20 @@ Partial Public Class frmFullParameters
                         ChkSenderIPs.Checked = True
                     End If
                 End If
-                If StrComp(Mid(line, 1, 11), "REMOTEIP1: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "REMOTEIP1: ", CompareMethod.Text) = 0 Then
                     TxtSam_SenderIP1.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 11), "REMOTEIP2: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "REMOTEIP2: ", CompareMethod.Text) = 0 Then
                     TxtSam_SenderIP2.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 11), "REMOTEIP3: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "REMOTEIP3: ", CompareMethod.Text) = 0 Then
                     TxtSam_SenderIP3.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 11), "REMOTEIP4: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "REMOTEIP4: ", CompareMethod.Text) = 0 Then
                     TxtSam_SenderIP4.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 10), "SMSBLOCK: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "SMSBLOCK: ", CompareMethod.Text) = 0 Then
                     If Mid(line, 11, 1) = "0" Then
                         ChkSMSSenders.Checked = False
                     End If
@@ -196,20 +196,20 @@ Partial Public Class frmFullParameters
                         ChkSMSSenders.Checked = True
                     End If
                 End If
-                If StrComp(Mid(line, 1, 12), "REMOTESMS1: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "REMOTESMS1: ", CompareMethod.Text) = 0 Then
                     TxtSam_SMS1.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "REMOTESMS2: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "REMOTESMS2: ", CompareMethod.Text) = 0 Then
                     TxtSam_SMS2.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "REMOTESMS3: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "REMOTESMS3: ", CompareMethod.Text) = 0 Then
                     TxtSam_SMS3.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 12), "REMOTESMS4: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "REMOTESMS4: ", CompareMethod.Text) = 0 Then
                     TxtSam_SMS4.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 11), "DIALBLOCK: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "DIALBLOCK: ", CompareMethod.Text) = 0 Then
                     If Mid(line, 12, 1) = "0" Then
                         ChkDialNumbers.Checked = False
                     End If
@@ -217,23 +217,23 @@ Partial Public Class frmFullParameters
                         ChkDialNumbers.Checked = True
                     End If
                 End If
-                If StrComp(Mid(line, 1, 13), "REMOTEDIAL1: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "REMOTEDIAL1: ", CompareMethod.Text) = 0 Then
                     TxtSam_Dial1.Text = Mid(line, 14).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 13), "REMOTEDIAL2: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "REMOTEDIAL2: ", CompareMethod.Text) = 0 Then
                     TxtSam_Dial2.Text = Mid(line, 14).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 13), "REMOTEDIAL3: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "REMOTEDIAL3: ", CompareMethod.Text) = 0 Then
                     TxtSam_Dial3.Text = Mid(line, 14).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 13), "REMOTEDIAL4: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "REMOTEDIAL4: ", CompareMethod.Text) = 0 Then
                     TxtSam_Dial4.Text = Mid(line, 14).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' Ends the loop the same way. Nothing after REMOTEDIAL4 is parsed in this
                     ' call.
                     timer100ms = 0
                 End If
 
-                If StrComp(Mid(line, 1, 13), "LOGINENABLE: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 13), "LOGINENABLE: ", CompareMethod.Text) = 0 Then
                     If Mid(line, 14, 1) = "0" Then
                         ChkLogin.Checked = False
                     End If
@@ -242,16 +242,16 @@ Partial Public Class frmFullParameters
                     End If
                 End If
 
-                If StrComp(Mid(line, 1, 11), "LOGINNAME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 11), "LOGINNAME: ", CompareMethod.Text) = 0 Then
                     TxtNewLoginUsername.Text = Mid(line, 12).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' The reported login name fills both the current and the new username boxes.
                     TxtLoginUsername.Text = TxtNewLoginUsername.Text
                 End If
-                If StrComp(Mid(line, 1, 15), "LOGINPASSWORD: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 15), "LOGINPASSWORD: ", CompareMethod.Text) = 0 Then
                     TxtNewLoginPassword.Text = Mid(line, 16).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     TxtLoginPassword.Text = TxtNewLoginPassword.Text
                 End If
-                If StrComp(Mid(line, 1, 12), "SERIALLOCK: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "SERIALLOCK: ", CompareMethod.Text) = 0 Then
                     If Mid(line, 13, 1) = "0" Then
                         ChkSerialLock.Checked = False
                     End If
@@ -259,27 +259,27 @@ Partial Public Class frmFullParameters
                         ChkSerialLock.Checked = True
                     End If
                 End If
-                If StrComp(Mid(line, 1, 14), "LOGINTIMEOUT: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 14), "LOGINTIMEOUT: ", CompareMethod.Text) = 0 Then
                     TxtSam_LoginTimeOut.Text = Mid(line, 15).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 17), "SESSIONIDLETIME: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 17), "SESSIONIDLETIME: ", CompareMethod.Text) = 0 Then
                     TxtSam_SessionIdleTime.Text = Mid(line, 18).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
 
-                If StrComp(Mid(line, 1, 10), "LGSMSMSG: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 10), "LGSMSMSG: ", CompareMethod.Text) = 0 Then
                     TxtSamLGSMSMsg.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 9), "LGSMSNO: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "LGSMSNO: ", CompareMethod.Text) = 0 Then
                     TxtSamLGSMSNo.Text = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' Ends the loop here. An LGSMSDELAY or PPPAUTH line after this one stays in
                     ' the buffer.
                     timer100ms = 0
 
                 End If
-                If StrComp(Mid(line, 1, 12), "LGSMSDELAY: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 12), "LGSMSDELAY: ", CompareMethod.Text) = 0 Then
                     TxtSamLGSmsDelay.Text = Mid(line, 13).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
-                If StrComp(Mid(line, 1, 9), "PPPAUTH: ", 1) = 0 Then
+                If StrComp(Mid(line, 1, 9), "PPPAUTH: ", CompareMethod.Text) = 0 Then
 
                     ' Only the exact values PAP and CHAP select a button. Any other value leaves
                     ' the choice unchanged.
@@ -414,9 +414,9 @@ Partial Public Class frmFullParameters
             ' Moves the caret to the end so text added to the box lands after what is already
             ' shown.
             TxtTerm.SelectionStart = TxtTerm.TextLength
-            ' Setting KeyChar to Chr(0) stops the text box from inserting the typed character.
+            ' Setting KeyChar to NullChar stops the text box from inserting the typed character.
             ' Only text put in the box some other way appears there.
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         End If
 
     End Sub

@@ -128,7 +128,7 @@ Partial Public Class frmPoll
 
             ' With the database off, the command is still sent and the reply appears only in the
             ' terminal text. The returned value is discarded.
-            askudp_string1("AT+QENG=" & ChrW(34) & "servingcell" & ChrW(34), "+QENG: " & ChrW(34) & "servingcell" & ChrW(34) & ",")
+            askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
         End If
     End Sub
 
@@ -163,7 +163,7 @@ Partial Public Class frmPoll
             ' stamped after the reply, so the two columns bracket the exchange.
             StrNow = Now.ToLocalTime
 
-            SMSresp1 = askudp_string1("AT+QENG=" & ChrW(34) & "servingcell" & ChrW(34), "+QENG: " & ChrW(34) & "servingcell" & ChrW(34) & ",")
+            SMSresp1 = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
             ' No reply means no database write at all for this modem.
             If Len(SMSresp1) = 0 Then
                 PollStatusStrip.Text = "No response from " + TxtSamIP.Text
@@ -183,14 +183,14 @@ Partial Public Class frmPoll
 
             ' Only these three states are parsed. Any other first field leaves the database row
             ' unchanged.
-            If xtxstr(0) = ChrW(34) & "NOCONN" & ChrW(34) Or xtxstr(0) = ChrW(34) & "CONNECT" & ChrW(34) Or xtxstr(0) = ChrW(34) & "LIMSRV" & ChrW(34) Then
+            If xtxstr(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
 
-                dbRAT = xtxstr(1).Trim(ChrW(34))
+                dbRAT = xtxstr(1).Trim(ControlChars.Quote)
                 dbband = ""
                 ' WCDMA fields are read by position: 3 carrier code, 4 and 5 identifiers, 6
                 ' channel, 9 and 10 signal levels. A shorter reply throws and is reported by the
                 ' Catch below.
-                If xtxstr(1) = ChrW(34) & "WCDMA" & ChrW(34) Then
+                If xtxstr(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
 
 
                     rssi = Val(xtxstr(6))
@@ -243,7 +243,7 @@ Partial Public Class frmPoll
 
                 ' LTE fields are read by position: 4 carrier code, 5 cell id, 6 PCID, 7 channel,
                 ' 12 to 14 signal levels.
-                If xtxstr(1) = ChrW(34) & "LTE" & ChrW(34) Then
+                If xtxstr(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
                     rsrq = Val(xtxstr(7))
                     If rsrq = 65535 Then
                     Else
@@ -340,7 +340,7 @@ Partial Public Class frmPoll
         Dim cmdstr As String
         Dim tempstr1 As String
         askudp_string1 = ""
-        cmdstr = atcommand & Chr(13) & Chr(10)
+        cmdstr = atcommand & vbCrLf
         Dim SendBuf As Byte() = System.Text.Encoding.ASCII.GetBytes(cmdstr)
         ' Replies come back to this port from the modem. RemoteUDPEndPoint is rebuilt on every
         ' call because EndReceiveFrom overwrites it with the sender of the last datagram.
@@ -362,9 +362,9 @@ Partial Public Class frmPoll
         ' would never end.
         While Not timout
             Application.DoEvents()
-            If InStr(PSDInbuff, Chr(13)) Then
-                tempstr1 = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+            If InStr(PSDInbuff, vbCr) Then
+                tempstr1 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                 ' Only a line starting with the expected prefix counts. For a line +QENG:
                 ' "servingcell","NOCONN","LTE",...<CR><LF>, the prefix is stripped and the result
                 ' is "NOCONN","LTE",... up to the CR.
@@ -519,7 +519,7 @@ Partial Public Class frmPoll
                     While Len(SMSresp1) = 0 And retrycount < Val(TxtPollAttempt.Text)
 
                         PollStatusStrip.Text = "Polling " + TxtSamIP.Text + " - attempt " + (retrycount + 1).ToString
-                        SMSresp1 = askudp_string1("AT+QENG=" & ChrW(34) & "servingcell" & ChrW(34), "+QENG: " & ChrW(34) & "servingcell" & ChrW(34) & ",")
+                        SMSresp1 = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
                         retrycount = retrycount + 1
                         ProgressBarPoll.Value = rowcount * Val(TxtPollAttempt.Text) + retrycount
 
@@ -536,11 +536,11 @@ Partial Public Class frmPoll
                     ' states, so only Last Poll changes for this row.
                     xtxstr = Split(Mid(SMSresp1, 1), ",")
 
-                    If xtxstr(0) = ChrW(34) & "NOCONN" & ChrW(34) Or xtxstr(0) = ChrW(34) & "CONNECT" & ChrW(34) Or xtxstr(0) = ChrW(34) & "LIMSRV" & ChrW(34) Then
+                    If xtxstr(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
 
-                        dbRAT = xtxstr(1).Trim(ChrW(34))
+                        dbRAT = xtxstr(1).Trim(ControlChars.Quote)
                         dbband = ""
-                        If xtxstr(1) = ChrW(34) & "WCDMA" & ChrW(34) Then
+                        If xtxstr(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
 
 
                             dbSRSSI = Val(xtxstr(6))
@@ -586,7 +586,7 @@ Partial Public Class frmPoll
                             dbrssi = 0
                         End If
 
-                        If xtxstr(1) = ChrW(34) & "LTE" & ChrW(34) Then
+                        If xtxstr(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
                             ' The channel number picks the band label. Ranges do not overlap, so
                             ' at most one assignment applies.
                             dbearfcn = Val(xtxstr(7))

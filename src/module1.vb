@@ -375,7 +375,7 @@ Module module1
             midpass = password
             m = 16 - m
             For i As Byte = 1 To m
-                midpass = midpass & Chr(0)
+                midpass = midpass & vbNullChar
             Next
         End If
         k0 = CUInt(Asc(Mid(midpass, 4, 1)) * &H1000000L + Asc(Mid(midpass, 3, 1)) * &H10000L + Asc(Mid(midpass, 2, 1)) * &H100L + Asc(Mid(midpass, 1, 1)) And &HFFFFFFFFL)
@@ -406,7 +406,7 @@ Module module1
             midpass = password
             m = 16 - m
             For i As Byte = 1 To m
-                midpass = midpass & Chr(0)
+                midpass = midpass & vbNullChar
             Next
         End If
         k0 = CUInt(Asc(Mid(midpass, 4, 1)) * &H1000000L + Asc(Mid(midpass, 3, 1)) * &H10000L + Asc(Mid(midpass, 2, 1)) * &H100L + Asc(Mid(midpass, 1, 1)) And &HFFFFFFFFL)
@@ -442,7 +442,7 @@ Module module1
             midstr = data
             m = 16 - m
             For i = 1 To m
-                midstr = midstr & Chr(0)
+                midstr = midstr & vbNullChar
             Next
         End If
         crctemp = CInt(CRC16B(midstr))
