@@ -134,17 +134,11 @@ Partial Public Class frmPoll
 
     Private Sub pollmodem()
 
-        Dim buff(200) As Byte, SMSresp1 As String
-        Dim routerstatus As String
-        Dim timeout, usrlogout As Boolean
-        Dim TxPower As String
-        Dim TxStatus As Boolean
-        Dim xtxstr() As String
-        Dim datsstr As String
+        Dim reply As String
+        Dim fields() As String
         Dim StrNow As String
-        Dim snr As Integer
-        Dim rsrq As Integer
-        Dim rssi As Integer
+        Dim dbearfcn As Integer
+        Dim dbuarfcn As Integer
         Try
             Dim hostip As String = TxtSamIP.Text
             Dim parsedAddress As IPAddress = Nothing
@@ -163,13 +157,13 @@ Partial Public Class frmPoll
             ' stamped after the reply, so the two columns bracket the exchange.
             StrNow = Now.ToLocalTime
 
-            SMSresp1 = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
+            reply = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
             ' No reply means no database write at all for this modem.
-            If Len(SMSresp1) = 0 Then
+            If Len(reply) = 0 Then
                 PollStatusStrip.Text = "No response from " + TxtSamIP.Text
                 Exit Sub
             End If
-            Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID, Pathlossstring As String
+            Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
             Dim dbrsrprscp, dbrsqreico, dbrssi As Integer
             dbcellinfo = ""
             dbnetcarrier = ""
@@ -179,121 +173,121 @@ Partial Public Class frmPoll
             dbPCID = ""
 
 
-            xtxstr = Split(Mid(SMSresp1, 1), ",")
+            fields = Split(Mid(reply, 1), ",")
 
             ' Only these three states are parsed. Any other first field leaves the database row
             ' unchanged.
-            If xtxstr(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
+            If fields(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or fields(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or fields(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
 
-                dbRAT = xtxstr(1).Trim(ControlChars.Quote)
+                dbRAT = fields(1).Trim(ControlChars.Quote)
                 dbband = ""
                 ' WCDMA fields are read by position: 3 carrier code, 4 and 5 identifiers, 6
                 ' channel, 9 and 10 signal levels. A shorter reply throws and is reported by the
                 ' Catch below.
-                If xtxstr(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
+                If fields(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
 
 
-                    rssi = Val(xtxstr(6))
-                    If rssi = 65535 Then
+                    dbuarfcn = Val(fields(6))
+                    If dbuarfcn = 65535 Then
                     Else
 
                         ' This is the fallback label when no range below matches. Str puts a
                         ' leading space before positive numbers, so 10700 gives " 2140".
-                        dbband = Str(rssi / 5)
+                        dbband = Str(dbuarfcn / 5)
                     End If
 
                     ' These channel ranges override the fallback with a named band. A value
                     ' outside every range keeps the fallback.
-                    If rssi >= 2937 And rssi <= 3088 Then
+                    If dbuarfcn >= 2937 And dbuarfcn <= 3088 Then
                         dbband = "900MHz"
 
                     End If
-                    If rssi >= 4357 And rssi <= 4458 Then
+                    If dbuarfcn >= 4357 And dbuarfcn <= 4458 Then
                         dbband = "850MHz"
 
                     End If
-                    If rssi >= 10562 And rssi <= 10838 Then
+                    If dbuarfcn >= 10562 And dbuarfcn <= 10838 Then
                         dbband = "2100MHz"
 
                     End If
 
 
-                    dbnetcarrier = xtxstr(3)
+                    dbnetcarrier = fields(3)
                     ' Only the codes "01" to "03" get a name. Any other code is stored as the
                     ' label in the Else branch.
-                    If xtxstr(3) = "01" Then
+                    If fields(3) = "01" Then
                         dbnetcarrier = "Telstra"
                     Else
-                        If xtxstr(3) = "02" Then
+                        If fields(3) = "02" Then
                             dbnetcarrier = "Optus"
                         Else
-                            If xtxstr(3) = "03" Then
+                            If fields(3) = "03" Then
                                 dbnetcarrier = "Vodafone"
                             Else
                                 dbnetcarrier = "Unknown"
                             End If
                         End If
                     End If
-                    dbPCID = xtxstr(4)
-                    dbcellid = xtxstr(5)
-                    dbrsrprscp = Val(xtxstr(9))
-                    dbrsqreico = Val(xtxstr(10))
+                    dbPCID = fields(4)
+                    dbcellid = fields(5)
+                    dbrsrprscp = Val(fields(9))
+                    dbrsqreico = Val(fields(10))
                     dbrssi = 0
                 End If
 
                 ' LTE fields are read by position: 4 carrier code, 5 cell id, 6 PCID, 7 channel,
                 ' 12 to 14 signal levels.
-                If xtxstr(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
-                    rsrq = Val(xtxstr(7))
-                    If rsrq = 65535 Then
+                If fields(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
+                    dbearfcn = Val(fields(7))
+                    If dbearfcn = 65535 Then
                     Else
 
-                        dbband = Str(rsrq / 5)
+                        dbband = Str(dbearfcn / 5)
                     End If
 
-                    If rsrq >= 0 And rsrq <= 599 Then
+                    If dbearfcn >= 0 And dbearfcn <= 599 Then
                         dbband = "2100MHz"
 
                     End If
-                    If rsrq >= 1200 And rsrq <= 1949 Then
+                    If dbearfcn >= 1200 And dbearfcn <= 1949 Then
                         dbband = "1800MHz"
 
                     End If
-                    If rsrq >= 2400 And rsrq <= 2649 Then
+                    If dbearfcn >= 2400 And dbearfcn <= 2649 Then
                         dbband = "850MHz"
 
                     End If
-                    If rsrq >= 2750 And rsrq <= 3449 Then
+                    If dbearfcn >= 2750 And dbearfcn <= 3449 Then
                         dbband = "2600MHz"
 
                     End If
-                    If rsrq >= 3450 And rsrq <= 3799 Then
+                    If dbearfcn >= 3450 And dbearfcn <= 3799 Then
                         dbband = "900MHz"
 
                     End If
-                    If rsrq >= 9210 And rsrq <= 9659 Then
+                    If dbearfcn >= 9210 And dbearfcn <= 9659 Then
                         dbband = "700MHz"
 
                     End If
-                    dbnetcarrier = xtxstr(4)
-                    If xtxstr(4) = "01" Then
+                    dbnetcarrier = fields(4)
+                    If fields(4) = "01" Then
                         dbnetcarrier = "Telstra"
                     Else
-                        If xtxstr(4) = "02" Then
+                        If fields(4) = "02" Then
                             dbnetcarrier = "Optus"
                         Else
-                            If xtxstr(4) = "03" Then
+                            If fields(4) = "03" Then
                                 dbnetcarrier = "Vodafone"
                             Else
                                 dbnetcarrier = "Unknown"
                             End If
                         End If
                     End If
-                    dbcellid = xtxstr(5)
-                    dbPCID = xtxstr(6)
-                    dbrsrprscp = Val(xtxstr(12))
-                    dbrsqreico = Val(xtxstr(13))
-                    dbrssi = Val(xtxstr(14))
+                    dbcellid = fields(5)
+                    dbPCID = fields(6)
+                    dbrsrprscp = Val(fields(12))
+                    dbrsqreico = Val(fields(13))
+                    dbrssi = Val(fields(14))
                 End If
 
 
@@ -310,7 +304,7 @@ Partial Public Class frmPoll
                                                   & ",[" & ModemPollTable & "].[Last Poll] = ?" _
                                                   & ",[" & ModemPollTable & "].[Last Poll Received] = ?" _
                                                   & " WHERE ((([" & ModemPollTable & "].[IP Address])= ?))", myConnection)
-                myCommand.Parameters.AddWithValue("@CellInfo", SMSresp1)
+                myCommand.Parameters.AddWithValue("@CellInfo", reply)
                 myCommand.Parameters.AddWithValue("@NetworkCarrier", dbnetcarrier)
                 myCommand.Parameters.AddWithValue("@RAT", dbRAT)
                 myCommand.Parameters.AddWithValue("@Band", dbband)
@@ -427,20 +421,19 @@ Partial Public Class frmPoll
         End If
     End Sub
 
-    Private Sub Poll_Databse()
+    Private Sub Poll_Database()
         Dim sSql As String
 
         ' Create a DataSet
         Dim myDataSet As New DataSet()
         Dim rowcount, retrycount As Integer
 
-        Dim IPAddress As String
-        Dim SMSresp1 As String
-        Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID, Pathlossstring As String
+        Dim reply As String
+        Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
 
-        Dim xtxstr() As String
+        Dim fields() As String
         Dim dbrsrprscp, dbrsqreico, dbrssi As Integer
-        Dim dbSRSSI As Integer
+        Dim dbuarfcn As Integer
         Dim dbearfcn As Integer
 
 
@@ -515,11 +508,11 @@ Partial Public Class frmPoll
                     retrycount = 0
 
 
-                    SMSresp1 = ""
-                    While Len(SMSresp1) = 0 And retrycount < Val(TxtPollAttempt.Text)
+                    reply = ""
+                    While Len(reply) = 0 And retrycount < Val(TxtPollAttempt.Text)
 
                         PollStatusStrip.Text = "Polling " + TxtSamIP.Text + " - attempt " + (retrycount + 1).ToString
-                        SMSresp1 = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
+                        reply = askudp_string1("AT+QENG=" & ControlChars.Quote & "servingcell" & ControlChars.Quote, "+QENG: " & ControlChars.Quote & "servingcell" & ControlChars.Quote & ",")
                         retrycount = retrycount + 1
                         ProgressBarPoll.Value = rowcount * Val(TxtPollAttempt.Text) + retrycount
 
@@ -534,62 +527,62 @@ Partial Public Class frmPoll
 
                     ' An empty reply splits into a single empty element. It matches none of the
                     ' states, so only Last Poll changes for this row.
-                    xtxstr = Split(Mid(SMSresp1, 1), ",")
+                    fields = Split(Mid(reply, 1), ",")
 
-                    If xtxstr(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or xtxstr(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
+                    If fields(0) = ControlChars.Quote & "NOCONN" & ControlChars.Quote Or fields(0) = ControlChars.Quote & "CONNECT" & ControlChars.Quote Or fields(0) = ControlChars.Quote & "LIMSRV" & ControlChars.Quote Then
 
-                        dbRAT = xtxstr(1).Trim(ControlChars.Quote)
+                        dbRAT = fields(1).Trim(ControlChars.Quote)
                         dbband = ""
-                        If xtxstr(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
+                        If fields(1) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
 
 
-                            dbSRSSI = Val(xtxstr(6))
-                            If dbSRSSI = 65535 Then
+                            dbuarfcn = Val(fields(6))
+                            If dbuarfcn = 65535 Then
                             Else
 
-                                dbband = Str(dbSRSSI / 5)
+                                dbband = Str(dbuarfcn / 5)
                             End If
 
 
-                            If dbSRSSI >= 2937 And dbSRSSI <= 3088 Then
+                            If dbuarfcn >= 2937 And dbuarfcn <= 3088 Then
                                 dbband = "900MHz"
 
                             End If
-                            If dbSRSSI >= 4357 And dbSRSSI <= 4458 Then
+                            If dbuarfcn >= 4357 And dbuarfcn <= 4458 Then
                                 dbband = "850MHz"
 
                             End If
-                            If dbSRSSI >= 10562 And dbSRSSI <= 10838 Then
+                            If dbuarfcn >= 10562 And dbuarfcn <= 10838 Then
                                 dbband = "2100MHz"
 
                             End If
 
 
-                            dbnetcarrier = xtxstr(3)
-                            If xtxstr(3) = "01" Then
+                            dbnetcarrier = fields(3)
+                            If fields(3) = "01" Then
                                 dbnetcarrier = "Telstra"
                             Else
-                                If xtxstr(3) = "02" Then
+                                If fields(3) = "02" Then
                                     dbnetcarrier = "Optus"
                                 Else
-                                    If xtxstr(3) = "03" Then
+                                    If fields(3) = "03" Then
                                         dbnetcarrier = "Vodafone"
                                     Else
                                         dbnetcarrier = "Unknown"
                                     End If
                                 End If
                             End If
-                            dbPCID = xtxstr(4)
-                            dbcellid = xtxstr(5)
-                            dbrsrprscp = Val(xtxstr(9))
-                            dbrsqreico = Val(xtxstr(10))
+                            dbPCID = fields(4)
+                            dbcellid = fields(5)
+                            dbrsrprscp = Val(fields(9))
+                            dbrsqreico = Val(fields(10))
                             dbrssi = 0
                         End If
 
-                        If xtxstr(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
+                        If fields(1) = ControlChars.Quote & "LTE" & ControlChars.Quote Then
                             ' The channel number picks the band label. Ranges do not overlap, so
                             ' at most one assignment applies.
-                            dbearfcn = Val(xtxstr(7))
+                            dbearfcn = Val(fields(7))
                             If dbearfcn = 65535 Then
                             Else
 
@@ -619,27 +612,27 @@ Partial Public Class frmPoll
                                 dbband = "700MHz"
 
                             End If
-                            dbnetcarrier = xtxstr(4)
-                            If xtxstr(4) = "01" Then
+                            dbnetcarrier = fields(4)
+                            If fields(4) = "01" Then
                                 dbnetcarrier = "Telstra"
                             Else
-                                If xtxstr(4) = "02" Then
+                                If fields(4) = "02" Then
                                     dbnetcarrier = "Optus"
                                 Else
-                                    If xtxstr(4) = "03" Then
+                                    If fields(4) = "03" Then
                                         dbnetcarrier = "Vodafone"
                                     Else
                                         dbnetcarrier = "Unknown"
                                     End If
                                 End If
                             End If
-                            dbcellid = xtxstr(5)
-                            dbPCID = xtxstr(6)
-                            dbrsrprscp = Val(xtxstr(12))
-                            dbrsqreico = Val(xtxstr(13))
-                            dbrssi = Val(xtxstr(14))
+                            dbcellid = fields(5)
+                            dbPCID = fields(6)
+                            dbrsrprscp = Val(fields(12))
+                            dbrsqreico = Val(fields(13))
+                            dbrssi = Val(fields(14))
                         End If
-                        myDataSet.Tables(0).Rows(rowcount).Item("Cell Info") = SMSresp1
+                        myDataSet.Tables(0).Rows(rowcount).Item("Cell Info") = reply
                         myDataSet.Tables(0).Rows(rowcount).Item("Network Carrier") = dbnetcarrier
                         myDataSet.Tables(0).Rows(rowcount).Item("RAT") = dbRAT
                         myDataSet.Tables(0).Rows(rowcount).Item("Band") = dbband
@@ -697,7 +690,7 @@ Partial Public Class frmPoll
         ' example, 1440 min gives 86,400,000 ms. Interval is an Int32, so the period must stay
         ' below about 35,791 minutes.
         Timer2.Interval = Val(TxtPollPeriod.Text) * 60 * 1000
-        Poll_Databse()
+        Poll_Database()
         ' Stop, pressed while the poll ran, has already left the polling state.
         If Not CmdStopPoll.Enabled Then Exit Sub
         PollStatusStrip.Text = "Poll idle state..."
