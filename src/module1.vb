@@ -109,8 +109,7 @@ Module module1
 
     Public Function IsAddressValid(ByVal addrString As String) As Boolean
         Dim address As System.Net.IPAddress
-        Dim bres As Boolean = System.Net.IPAddress.TryParse(addrString, address)
-        Return bres
+        Return System.Net.IPAddress.TryParse(addrString, address)
     End Function
     Public Function myIP() As System.Net.IPAddress
         Dim addresses() As System.Net.IPAddress
@@ -127,9 +126,9 @@ Module module1
         Next i
     End Function
     Public Sub delay1(ByRef interval As Int16)
-        Dim StartingTime As Date
-        StartingTime = Date.UtcNow.AddSeconds(interval)
-        Do While StartingTime > Date.UtcNow
+        Dim EndTime As Date
+        EndTime = Date.UtcNow.AddSeconds(interval)
+        Do While EndTime > Date.UtcNow
             Application.DoEvents()
         Loop
     End Sub
@@ -488,18 +487,18 @@ Module module1
         encrypt_datalen16 = outstr
     End Function
     Public Function decrypt_datalen16(ByRef endata As String, ByRef passkey As String)
-        Dim crc1, crc2 As Byte
+        Dim highdigit, lowdigit As Byte
         Dim i As Integer
         Dim decodebin(16) As Byte
         On Error Resume Next
         For i = 0 To 15
-            crc1 = CByte(Asc(Mid(endata, (i * 2) + 1, 1)))
-            crc2 = CByte(Asc(Mid(endata, i * 2 + 2, 1)))
-            If (crc2 >= &H30 And crc2 <= &H39) Then crc2 = CByte(crc2 - &H30)
-            If (crc2 >= &H41 And crc2 <= &H46) Then crc2 = CByte(crc2 - &H37)
-            If (crc1 >= &H30 And crc1 <= &H39) Then crc1 = CByte(crc1 - &H30)
-            If (crc1 >= &H41 And crc1 <= &H46) Then crc1 = CByte(crc1 - &H37)
-            decodebin(i) = CByte(crc1 * 16 + crc2)
+            highdigit = CByte(Asc(Mid(endata, (i * 2) + 1, 1)))
+            lowdigit = CByte(Asc(Mid(endata, i * 2 + 2, 1)))
+            If (lowdigit >= &H30 And lowdigit <= &H39) Then lowdigit = CByte(lowdigit - &H30)
+            If (lowdigit >= &H41 And lowdigit <= &H46) Then lowdigit = CByte(lowdigit - &H37)
+            If (highdigit >= &H30 And highdigit <= &H39) Then highdigit = CByte(highdigit - &H30)
+            If (highdigit >= &H41 And highdigit <= &H46) Then highdigit = CByte(highdigit - &H37)
+            decodebin(i) = CByte(highdigit * 16 + lowdigit)
         Next
         Dim t1, t2, t3, t4 As UInt32
 
@@ -532,12 +531,10 @@ Module module1
         Next
     End Function
     Public Function resolvehostname(ByVal hostname As String) As String
-        Dim tempString As String
         Dim addrEntry As System.Net.IPHostEntry
         Try
             addrEntry = System.Net.Dns.GetHostEntry(hostname)
-            tempString = addrEntry.AddressList(0).ToString
-            Return (tempString)
+            Return (addrEntry.AddressList(0).ToString)
         Catch ex As Exception
             MsgBox(ex.Message)
             resolvehostname = ""
