@@ -9,7 +9,7 @@ Partial Public Class frmFullParameters
 	Inherits System.Windows.Forms.Form
 
 
-    Private Sub frmParameters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFullParameters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Any failing statement in this handler is skipped and loading continues, so a registry
         ' value that cannot convert or a socket that fails to bind leaves its control unset and
         ' raises no error.
@@ -413,16 +413,12 @@ Partial Public Class frmFullParameters
 
     Private Sub UDPStreamReceiver(ByVal ar As IAsyncResult)
         Try
-            Dim bytesPeeked As Integer = 0
-            Dim byteMessage As String = ""
-            bytesPeeked = 0
-
             ' EndReceiveFrom replaces RemoteUDPEndPoint with the sender of this datagram.
-            bytesPeeked = UDPSocket.EndReceiveFrom(ar, RemoteUDPEndPoint)
+            Dim bytesReceived As Integer = UDPSocket.EndReceiveFrom(ar, RemoteUDPEndPoint)
             ' ASCII decoding turns every byte above 127 into "?".
-            byteMessage = System.Text.ASCIIEncoding.ASCII.GetString(readBuffer, 0, bytesPeeked)
+            Dim message As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, bytesReceived)
             ' This runs on the socket callback thread, not the UI thread.
-            RaiseEvent LineReceived(byteMessage)
+            RaiseEvent LineReceived(message)
 
             ' The next receive is armed only after the event handlers return. An exception before
             ' this point ends the receive loop, and the next command arms a new one.

@@ -68,7 +68,7 @@ Partial Public Class frmSystemSetup
 	''' <summary>
 	''' The form is disposed on close, so each showing needs a new instance.
 	''' </summary>
-	Private Sub frmUART_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+	Private Sub frmSystemSetup_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 		Me.Dispose()
 	End Sub
 	
