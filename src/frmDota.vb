@@ -212,7 +212,6 @@ Public Class frmDota
     End Function
 
     Private Sub CmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdCancel.Click
-        Dim cancelBytes As Byte() = {CAN}
         CancelSend = True
         CmdCancel.Enabled = False
         CmdUpdate.Enabled = True
@@ -504,7 +503,7 @@ Public Class frmDota
         ' The UDP and TCP paths wait on PSDInbuff, which is filled by the socket receive
         ' callbacks. The serial paths wait on UARTInbuff.
         If (RadioButtonUDP.Checked = True) Or (RadioButtonTCP.Checked = True) Then
-            Dim str4() As Byte = System.Text.ASCIIEncoding.Default.GetBytes(str)
+            Dim cmdbytes() As Byte = System.Text.Encoding.Default.GetBytes(str)
             timer100ms = 100
             PSDInbuff = ""
             flag = False
@@ -512,9 +511,9 @@ Public Class frmDota
             Do While (Not flag) And (timer100ms <> 0) And CancelSend = False
                 Timer2.Tag = 30
                 If (RadioButtonUDP.Checked = True) Then
-                    UDPSocket.SendTo(str4, 0, str4.Length, SocketFlags.None, RemoteUDPEndPoint)
+                    UDPSocket.SendTo(cmdbytes, 0, cmdbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
                 Else
-                    TCPClientSocket.Send(str4, 0, str4.Length, SocketFlags.None)
+                    TCPClientSocket.Send(cmdbytes, 0, cmdbytes.Length, SocketFlags.None)
                 End If
                 Do While (Not flag) And (CDbl(Timer2.Tag) <> 0) And CancelSend = False
                     System.Windows.Forms.Application.DoEvents()
@@ -610,10 +609,9 @@ Public Class frmDota
 
         tempFileAddr = return_program_addr_sam(filename)
         tempFileLen = return_program_size(filename)
-        Dim oneCommand As String = "AT$DOWNLOADPROGRAM="
         ' A 100000-byte file gives "AT$DOWNLOADPROGRAM=100000,0" and CR. The address is whatever
         ' return_program_addr_sam returns, which is 0.
-        cmd_string = oneCommand & tempFileLen & "," & tempFileAddr & vbCr
+        cmd_string = "AT$DOWNLOADPROGRAM=" & tempFileLen & "," & tempFileAddr & vbCr
 
         If (RadioButtonCOM.Checked = True) Or (RadioButtonCSD.Checked = True) Then
 
@@ -638,7 +636,7 @@ Public Class frmDota
         End If
 
         If (RadioButtonUDP.Checked = True) Or (RadioButtonTCP.Checked = True) Then
-            Dim str() As Byte = System.Text.ASCIIEncoding.Default.GetBytes(cmd_string)
+            Dim cmdbytes() As Byte = System.Text.Encoding.Default.GetBytes(cmd_string)
             timer100ms = 100
             PSDInbuff = ""
             flag = False
@@ -646,9 +644,9 @@ Public Class frmDota
             Do While (Not flag) And (timer100ms <> 0) And (CancelSend = False)
                 Timer2.Tag = 30
                 If (RadioButtonUDP.Checked = True) Then
-                    UDPSocket.SendTo(str, 0, str.Length, SocketFlags.None, RemoteUDPEndPoint)
+                    UDPSocket.SendTo(cmdbytes, 0, cmdbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
                 Else
-                    TCPClientSocket.Send(str, 0, str.Length, SocketFlags.None)
+                    TCPClientSocket.Send(cmdbytes, 0, cmdbytes.Length, SocketFlags.None)
                 End If
                 Do While (Not flag) And (CDbl(Timer2.Tag) <> 0) And (CancelSend = False)
                     System.Windows.Forms.Application.DoEvents()
@@ -795,8 +793,7 @@ Public Class frmDota
         Dim flag As Boolean
         On Error Resume Next
 
-        Dim oneCommand As String = "AT$INSTALLDOWNLOAD"
-        cmd_string = oneCommand & vbCr
+        cmd_string = "AT$INSTALLDOWNLOAD" & vbCr
 
         If (RadioButtonCOM.Checked = True) Or (RadioButtonCSD.Checked = True) Then
 
@@ -821,7 +818,7 @@ Public Class frmDota
         End If
 
         If (RadioButtonUDP.Checked = True) Or (RadioButtonTCP.Checked = True) Then
-            Dim str() As Byte = System.Text.ASCIIEncoding.Default.GetBytes(cmd_string)
+            Dim cmdbytes() As Byte = System.Text.Encoding.Default.GetBytes(cmd_string)
             timer100ms = 100
             PSDInbuff = ""
             flag = False
@@ -829,9 +826,9 @@ Public Class frmDota
             Do While (Not flag) And (timer100ms <> 0) And CancelSend = False
                 Timer2.Tag = 30
                 If (RadioButtonUDP.Checked = True) Then
-                    UDPSocket.SendTo(str, 0, str.Length, SocketFlags.None, RemoteUDPEndPoint)
+                    UDPSocket.SendTo(cmdbytes, 0, cmdbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
                 Else
-                    TCPClientSocket.Send(str, 0, str.Length, SocketFlags.None)
+                    TCPClientSocket.Send(cmdbytes, 0, cmdbytes.Length, SocketFlags.None)
                 End If
                 Do While (Not flag) And (CDbl(Timer2.Tag) <> 0) And CancelSend = False
                     System.Windows.Forms.Application.DoEvents()
@@ -907,9 +904,9 @@ Public Class frmDota
                     Chr(xmodemblockno) & Chr(blockno) & Chr(&HFF - blockno) & xmodemblock & Chr(CRCL)
         End If
 
-        ' ASCIIEncoding.Default is the shared Encoding.Default, which is the system ANSI code page
-        ' and not 7-bit ASCII. Chr also maps through that code page.
-        pktinfo = System.Text.ASCIIEncoding.Default.GetBytes(str)
+        ' Encoding.Default is the system ANSI code page and not 7-bit ASCII. Chr also maps through
+        ' that code page.
+        pktinfo = System.Text.Encoding.Default.GetBytes(str)
 
         If (RadioButtonCOM.Checked = True) Or (RadioButtonCSD.Checked = True) Then
             ' Whole-block budget in 100 ms ticks: 30 s over serial or CSD, 90 s over UDP or TCP.
@@ -1523,7 +1520,6 @@ Public Class frmDota
         ' Three ESC characters after 1 s of silence. Success means a line that starts with
         ' response, compared without regard to case.
         frmSam.SamSerialPort.Write(Chr(27) & Chr(27) & Chr(27))
-        timer100ms = 10
         timer100ms = 30
         UARTInbuff = ""
         Dim flag As Boolean = False
@@ -1615,9 +1611,7 @@ Public Class frmDota
         Dim response As String
         Dim lockword1, lockword2 As String
         Dim word1, word2 As UInteger
-        Dim address As String
-        Dim datawords(200) As Byte
-        Dim TempString As String
+        Dim command As String
         On Error Resume Next
 
         CmdLogIn.Enabled = False
@@ -1639,9 +1633,9 @@ Public Class frmDota
 
         ' Only the first request on TCP, UDP and CSD carries the "<00000000>" prefix.
         If RadioButtonCOM.Checked = True Then
-            address = "AT$LOGIN=2,,"
+            command = "AT$LOGIN=2,,"
         Else
-            address = "<00000000>AT$LOGIN=2,,"
+            command = "<00000000>AT$LOGIN=2,,"
         End If
 
         'LogIn by TCP Mode
@@ -1649,7 +1643,7 @@ Public Class frmDota
             If TCPClientSocket.Connected <> True Then
                 MsgBox("TCP is not connected", MsgBoxStyle.Exclamation)
             Else
-                response = asktcp_string1(address, "$LOGIN: ")
+                response = asktcp_string1(command, "$LOGIN: ")
                 If Len(response) > 0 Then
                     lockword1 = Mid(response, 1, InStr(response, ",") - 1)
                     ' Keeps the last nine digits, because nine decimal digits always fit a
@@ -1663,15 +1657,11 @@ Public Class frmDota
                     ' The second value runs to the end of the reply, less any trailing CR or LF.
                     lockword2 = Mid(response, 1).TrimEnd(New Char() {ControlChars.Cr, ControlChars.Lf})
                     word2 = CUInt(lockword2)
-                    TempString = TxtLoginPassword.Text
-                    ' The box is reassigned from TempString after K_encipher, and a later login
-                    ' attempt reads the box.
-                    K_encipher(word2, word1, TempString)
-                    TxtLoginPassword.Text = TempString
+                    K_encipher(word2, word1, TxtLoginPassword.Text)
                     ' The second value from the reply goes first, then the first value, then the
                     ' username.
-                    address = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
-                    response = asktcp_string1(address, "$LOGIN: ")
+                    command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                    response = asktcp_string1(command, "$LOGIN: ")
                     ' Success leaves the LogIn button disabled. Every failure path reaches the
                     ' re-enable at the end.
                     If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
@@ -1696,7 +1686,7 @@ Public Class frmDota
                 Exit Sub
             End If
 
-            response = askudp_string1(address, "$LOGIN: ")
+            response = askudp_string1(command, "$LOGIN: ")
             If Len(response) > 0 Then
                 lockword1 = Mid(response, 1, InStr(response, ",") - 1)
                 If (Len(lockword1) > 9) Then
@@ -1707,11 +1697,9 @@ Public Class frmDota
                 response = Mid(response, InStr(response, ",") + 1)
                 lockword2 = Mid(response, 1).TrimEnd(New Char() {ControlChars.Cr, ControlChars.Lf})
                 word2 = CUInt(lockword2)
-                TempString = TxtLoginPassword.Text
-                K_encipher(word2, word1, TempString)
-                TxtLoginPassword.Text = TempString
-                address = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
-                response = askudp_string1(address, "$LOGIN: ")
+                K_encipher(word2, word1, TxtLoginPassword.Text)
+                command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                response = askudp_string1(command, "$LOGIN: ")
                 If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                     Exit Sub
                 Else
@@ -1723,7 +1711,7 @@ Public Class frmDota
         End If
         'LogIn by CSD Mode
         If RadioButtonCSD.Checked = True Then
-            response = frmSam.ask_string1(address, "$LOGIN: ")
+            response = frmSam.ask_string1(command, "$LOGIN: ")
             If Len(response) > 0 Then
                 lockword1 = Mid(response, 1, InStr(response, ",") - 1)
                 If (Len(lockword1) > 9) Then
@@ -1734,11 +1722,9 @@ Public Class frmDota
                 response = Mid(response, InStr(response, ",") + 1)
                 lockword2 = Mid(response, 1).TrimEnd(New Char() {ControlChars.Cr, ControlChars.Lf})
                 word2 = CUInt(lockword2)
-                TempString = TxtLoginPassword.Text
-                K_encipher(word2, word1, TempString)
-                TxtLoginPassword.Text = TempString
-                address = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
-                response = frmSam.ask_string1(address, "$LOGIN: ")
+                K_encipher(word2, word1, TxtLoginPassword.Text)
+                command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                response = frmSam.ask_string1(command, "$LOGIN: ")
                 If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                     Exit Sub
                 Else
@@ -1751,8 +1737,8 @@ Public Class frmDota
         'LogIn by Serial Mode
         If RadioButtonCOM.Checked = True Then
             ' Over COM the username and password are sent exactly as they stand in the boxes.
-            address = "AT$LOGIN=2," & TxtLoginUsername.Text & "," & TxtLoginPassword.Text
-            response = frmSam.ask_string1(address, "$LOGIN: SUCCESSFU")
+            command = "AT$LOGIN=2," & TxtLoginUsername.Text & "," & TxtLoginPassword.Text
+            response = frmSam.ask_string1(command, "$LOGIN: SUCCESSFU")
             If Len(response) > 0 Then
                 Exit Sub
             Else
@@ -1778,10 +1764,10 @@ Public Class frmDota
     Public Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim outbuff As String
         Dim buff As String
-        Dim mac() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCr & vbLf)
+        Dim bytesToSend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCr & vbLf)
         'Do simple ask
         PSDInbuff = ""
-        TCPClientSocket.Send(mac, 0, mac.Length, SocketFlags.None)
+        TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, SocketFlags.None)
         'Timer check if no respond
         timer100ms = 100
         outbuff = ""
@@ -1806,14 +1792,14 @@ Public Class frmDota
     Public Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim outbuff As String
         Dim buff As String
-        Dim mac() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCr & vbLf)
+        Dim bytesToSend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCr & vbLf)
         ' The endpoint is rebuilt from TxtSam_IP and a receive is posted before sending, so the
         ' reply is caught even when no update has run yet.
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
 
         PSDInbuff = ""
-        UDPSocket.SendTo(mac, 0, mac.Length, SocketFlags.None, RemoteUDPEndPoint)
+        UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
         outbuff = ""
         Dim flag As Boolean = False
