@@ -266,9 +266,9 @@ OnError:
 
     Private Sub CmdLogIn_Click(sender As Object, e As EventArgs) Handles CmdLogIn.Click
 
-        Dim b(0 To 200) As Byte, h, i, k, l As String
-        Dim u, v As UInt32
-        Dim send_at_res, s As Boolean, stemp As String
+        Dim response, command, lockword1, lockword2 As String
+        Dim word1, word2 As UInt32
+        Dim send_at_res, LoginComplete As Boolean, line As String
         CmdLogIn.Enabled = False
         ' An error (a closed port, a reply that does not parse) enables LogIn again at LogInError.
         On Error GoTo LogInError
@@ -288,39 +288,39 @@ OnError:
         End If
 
         ' The first request carries empty fields and asks the device for a challenge. The reply
-        ' has the form "<u>,<v>".
-        i = "AT$LOGIN=2,,"
+        ' has the form "<word1>,<word2>".
+        command = "AT$LOGIN=2,,"
         If RadioButtonTCP.Checked Then
             If (TCPClientSocket.Connected) Then
 
-                h = asktcp_string1(i, "$LOGIN: ")
+                response = asktcp_string1(command, "$LOGIN: ")
                 'login command
-                If Len(h) > 0 Then
+                If Len(response) > 0 Then
                     ' The challenge reply must hold a comma. With no comma InStr returns 0, Mid
                     ' gets length -1 and throws, which ends at LogInError.
-                    k = Mid(h, 1, InStr(h, ",") - 1)
+                    lockword1 = Mid(response, 1, InStr(response, ",") - 1)
                     ' Only the last 9 digits of the first field are kept so that CUInt cannot
                     ' overflow: 999,999,999 is below the UInt32 limit of 4,294,967,295. For
                     ' example, "12345678901" becomes "345678901".
-                    If Len(k) > 9 Then
-                        k = Mid(k, Len(k) - 9 + 1)
+                    If Len(lockword1) > 9 Then
+                        lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
                     End If
-                    u = CUInt(CLng(k))
-                    h = Mid(h, InStr(h, ",") + 1)
-                    l = Mid(h, 1)
-                    l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                    word1 = CUInt(CLng(lockword1))
+                    response = Mid(response, InStr(response, ",") + 1)
+                    lockword2 = Mid(response, 1)
+                    lockword2 = lockword2.TrimEnd(ControlChars.Cr, ControlChars.Lf)
                     ' The second field is not shortened, so it must already be within the UInt32
                     ' range or CUInt throws an OverflowException.
-                    v = CUInt(CLng(l))
+                    word2 = CUInt(CLng(lockword2))
 
-                    K_encipher(v, u, TxtLoginPassword.Text)
+                    K_encipher(word2, word1, TxtLoginPassword.Text)
 
-                    ' The values go back in the order v then u, which is the reverse of the order
-                    ' they were parsed in.
-                    i = "AT$LOGIN=2," + v.ToString + "," + u.ToString + "," + TxtLoginUsername.Text
+                    ' The values go back in the order word2 then word1, which is the reverse of the
+                    ' order they were parsed in.
+                    command = "AT$LOGIN=2," + word2.ToString + "," + word1.ToString + "," + TxtLoginUsername.Text
 
-                    h = asktcp_string1(i, "$LOGIN: ")
-                    If StrComp(Mid(h, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
+                    response = asktcp_string1(command, "$LOGIN: ")
+                    If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                     End If
                 End If
             Else
@@ -341,24 +341,24 @@ OnError:
                 Exit Sub
             End If
 
-            h = askudp_string1(i, "$LOGIN: ")
+            response = askudp_string1(command, "$LOGIN: ")
             'login command
-            If Len(h) > 0 Then
-                k = Mid(h, 1, InStr(h, ",") - 1)
-                If Len(k) > 9 Then
-                    k = Mid(k, Len(k) - 9 + 1)
+            If Len(response) > 0 Then
+                lockword1 = Mid(response, 1, InStr(response, ",") - 1)
+                If Len(lockword1) > 9 Then
+                    lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
                 End If
-                u = CUInt(CLng(k))
-                h = Mid(h, InStr(h, ",") + 1)
-                l = Mid(h, 1)
-                l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                v = CUInt(CLng(l))
+                word1 = CUInt(CLng(lockword1))
+                response = Mid(response, InStr(response, ",") + 1)
+                lockword2 = Mid(response, 1)
+                lockword2 = lockword2.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                word2 = CUInt(CLng(lockword2))
 
-                K_encipher(v, u, TxtLoginPassword.Text)
-                i = "AT$LOGIN=2," + v.ToString + "," + u.ToString + "," + TxtLoginUsername.Text
+                K_encipher(word2, word1, TxtLoginPassword.Text)
+                command = "AT$LOGIN=2," + word2.ToString + "," + word1.ToString + "," + TxtLoginUsername.Text
 
-                h = askudp_string1(i, "$LOGIN: ")
-                If StrComp(Mid(h, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
+                response = askudp_string1(command, "$LOGIN: ")
+                If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                 End If
             End If
 
@@ -366,33 +366,33 @@ OnError:
         End If
 
         If RadioButtonCSD.Checked Then
-            h = frmSam.ask_string1(i, "$LOGIN: ")
+            response = frmSam.ask_string1(command, "$LOGIN: ")
             'login command
-            If Len(h) > 0 Then
-                k = Mid(h, 1, InStr(h, ",") - 1)
-                If Len(k) > 9 Then
-                    k = Mid(k, Len(k) - 9 + 1)
+            If Len(response) > 0 Then
+                lockword1 = Mid(response, 1, InStr(response, ",") - 1)
+                If Len(lockword1) > 9 Then
+                    lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
                 End If
-                u = CUInt(CLng(k))
-                h = Mid(h, InStr(h, ",") + 1)
-                l = Mid(h, 1)
-                l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                v = CUInt(CLng(l))
+                word1 = CUInt(CLng(lockword1))
+                response = Mid(response, InStr(response, ",") + 1)
+                lockword2 = Mid(response, 1)
+                lockword2 = lockword2.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                word2 = CUInt(CLng(lockword2))
 
-                K_encipher(v, u, TxtLoginPassword.Text)
-                i = "AT$LOGIN=2," + v.ToString + "," + u.ToString + "," + TxtLoginUsername.Text
+                K_encipher(word2, word1, TxtLoginPassword.Text)
+                command = "AT$LOGIN=2," + word2.ToString + "," + word1.ToString + "," + TxtLoginUsername.Text
 
-                h = frmSam.ask_string1(i, "$LOGIN: ")
-                If StrComp(Mid(h, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
+                response = frmSam.ask_string1(command, "$LOGIN: ")
+                If StrComp(Mid(response, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
                 End If
             End If
         End If
 
         If RadioButtonCOM.Checked Then
             ' Over COM there is no challenge step. The username and password are sent as typed.
-            i = "AT$LOGIN=2," + TxtLoginUsername.Text + "," + TxtLoginPassword.Text
-            h = frmSam.ask_string1(i, "$LOGIN: SUCCESSFU")
-            If Len(h) > 0 Then
+            command = "AT$LOGIN=2," + TxtLoginUsername.Text + "," + TxtLoginPassword.Text
+            response = frmSam.ask_string1(command, "$LOGIN: SUCCESSFU")
+            If Len(response) > 0 Then
             End If
         End If
         If RadioButtonSMS.Checked Then
@@ -401,47 +401,47 @@ OnError:
             frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCr & vbLf)
             delay1(1)
 
-            send_at_res = send_sms(i, TxtSam_Phoneno.Text)
+            send_at_res = send_sms(command, TxtSam_Phoneno.Text)
             If (send_at_res) Then
                 ' The budget of 150 is shared by both SMS stages, because the inner loop does not
                 ' reset it.
                 timer100ms = 150
                 UARTInbuff = ""
-                s = False
+                LoginComplete = False
             End If
-            While (s = False) And (timer100ms <> 0) And (cancelform = False)
+            While (LoginComplete = False) And (timer100ms <> 0) And (cancelform = False)
                 Application.DoEvents()
                 If InStr(UARTInbuff, vbLf, CompareMethod.Binary) Then
-                    stemp = Mid$(UARTInbuff, 1, InStr(UARTInbuff, vbLf, CompareMethod.Binary))
+                    line = Mid$(UARTInbuff, 1, InStr(UARTInbuff, vbLf, CompareMethod.Binary))
                     UARTInbuff = Mid$(UARTInbuff, InStr(UARTInbuff, vbLf, CompareMethod.Binary) + 1)
 
-                    If StrComp(Mid$(stemp, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
-                        h = Mid$(stemp, 9)
-                        If Len(h) > 0 Then
-                            k = Mid(h, 1, InStr(h, ",") - 1)
-                            If Len(k) > 9 Then
-                                k = Mid(k, Len(k) - 9 + 1)
+                    If StrComp(Mid$(line, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                        response = Mid$(line, 9)
+                        If Len(response) > 0 Then
+                            lockword1 = Mid(response, 1, InStr(response, ",") - 1)
+                            If Len(lockword1) > 9 Then
+                                lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
                             End If
-                            u = CUInt(CLng(k))
-                            h = Mid(h, InStr(h, ",") + 1)
-                            l = Mid(h, 1)
-                            l = l.TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                            v = CUInt(CLng(l))
-                            K_encipher(v, u, TxtLoginPassword.Text)
-                            i = "AT$LOGIN=2," + v.ToString + "," + u.ToString + "," + TxtLoginUsername.Text
+                            word1 = CUInt(CLng(lockword1))
+                            response = Mid(response, InStr(response, ",") + 1)
+                            lockword2 = Mid(response, 1)
+                            lockword2 = lockword2.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                            word2 = CUInt(CLng(lockword2))
+                            K_encipher(word2, word1, TxtLoginPassword.Text)
+                            command = "AT$LOGIN=2," + word2.ToString + "," + word1.ToString + "," + TxtLoginUsername.Text
 
-                            send_at_res = send_sms(i, TxtSam_Phoneno.Text)
+                            send_at_res = send_sms(command, TxtSam_Phoneno.Text)
                             If (send_at_res) Then
                                 ' The outer loop's condition is rechecked only after this loop
                                 ' ends on success, timeout or cancel.
-                                While (s = False) And (timer100ms <> 0) And (cancelform = False)
+                                While (LoginComplete = False) And (timer100ms <> 0) And (cancelform = False)
                                     Application.DoEvents()
                                     If InStr(UARTInbuff, vbLf, CompareMethod.Binary) Then
-                                        stemp = Mid$(UARTInbuff, 1, InStr(UARTInbuff, vbLf, CompareMethod.Binary))
+                                        line = Mid$(UARTInbuff, 1, InStr(UARTInbuff, vbLf, CompareMethod.Binary))
                                         UARTInbuff = Mid$(UARTInbuff, InStr(UARTInbuff, vbLf, CompareMethod.Binary) + 1)
 
-                                        If StrComp(Mid$(stemp, 9, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
-                                            s = True
+                                        If StrComp(Mid$(line, 9, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
+                                            LoginComplete = True
                                         End If
                                     End If
                                 End While
@@ -464,7 +464,7 @@ LogInError:
     Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
 
         Dim asktemp, s As String, tn1 As Boolean
-        Dim datatosend() As Byte = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand + vbCrLf)
+        Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
@@ -499,7 +499,7 @@ LogInError:
     Function asktcp_string2(ByVal atcommand As String, ByVal minimumlen As Integer) As String
 
         Dim asktemp, s As String, tn1 As Boolean
-        Dim datatosend() As Byte = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand + vbCrLf)
+        Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
@@ -533,7 +533,7 @@ LogInError:
     Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
 
         Dim asktemp, s As String, tn1 As Boolean
-        Dim datatosend() As Byte = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand + vbCrLf)
+        Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         ' The endpoint is rebuilt from the text box on every call, so edits to the address take
         ' effect immediately.
         RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
