@@ -4,21 +4,14 @@ Partial Public Class frmFullParameters
     Public WithEvents TxtSam_RTCPPort As System.Windows.Forms.TextBox
 
     Private Sub CmdLogIn_Click(sender As System.Object, e As System.EventArgs) Handles CmdLogIn.Click
-        Dim RecData(200) As Byte 'UDP Server Socket Receive Buffer
-
         Dim LoginComplete As Boolean
         Dim RXstring As String
-        Dim StrValue As String
-        Dim UDPString As String
-        Dim ks1 As String
-        Dim ks2 As String
-        Dim Loginvar1 As String
-        Dim Loginvar2 As String
-        Dim Loginvar2b As String
-        Dim Loginvar3 As Long
-        Dim Loginvar3b As Long
-        Dim Loginvar2c As UInt32
-        Dim Loginvar3c As UInt32
+        Dim line As String
+        Dim command As String
+        Dim lockword1 As String
+        Dim lockword2 As String
+        Dim word1 As UInt32
+        Dim word2 As UInt32
 
         Dim DBIPURL As String
         Dim DBUsername As String
@@ -41,24 +34,22 @@ Partial Public Class frmFullParameters
         'AT$LOGIN=0 - Disable Login
         'AT$LOGIN=1,"Username","Password" -Set Login. Username,Password
         'AT$LOGIN=2 Login
-        Loginvar1 = "AT$LOGIN=2,,"
+        command = "AT$LOGIN=2,,"
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
-                RXstring = asktcp_string1(Loginvar1, "$LOGIN: ")
+                RXstring = asktcp_string1(command, "$LOGIN: ")
                 If Len(RXstring) > 0 Then
-                    Loginvar2 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
-                    If Len(Loginvar2) > 9 Then Loginvar2 = Mid(Loginvar2, Len(Loginvar2) - 9 + 1)
-                    Loginvar2b = CLng(Loginvar2)
-                    Loginvar2c = CUInt(Loginvar2b)
+                    lockword1 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
+                    If Len(lockword1) > 9 Then lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
+                    word1 = CUInt(CLng(lockword1))
                     RXstring = Mid(RXstring, InStr(RXstring, ",") + 1)
-                    Loginvar3 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
-                    Loginvar3b = CLng(Loginvar3)
-                    Loginvar3c = CUInt(Loginvar3b)
+                    lockword2 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
+                    word2 = CUInt(CLng(lockword2))
 
-                    Call K_encipher(Loginvar3c, Loginvar2c, TxtLoginPassword.Text)
+                    Call K_encipher(word2, word1, TxtLoginPassword.Text)
 
-                    Loginvar1 = "AT$LOGIN=2," & Loginvar3c.ToString & "," & Loginvar2c.ToString & "," & TxtLoginUsername.Text
-                    RXstring = asktcp_string1(Loginvar1, "$LOGIN: ")
+                    command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                    RXstring = asktcp_string1(command, "$LOGIN: ")
                     If (StrComp(Mid(RXstring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0) Then
                         LoginComplete = True
                     End If
@@ -76,19 +67,17 @@ Partial Public Class frmFullParameters
                 CmdLogIn.Enabled = True
                 Exit Sub
             End If
-            RXstring = askudp_string1(Loginvar1, "$LOGIN: ")
+            RXstring = askudp_string1(command, "$LOGIN: ")
             If Len(RXstring) > 0 Then
-                Loginvar2 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
-                If Len(Loginvar2) > 9 Then Loginvar2 = Mid(Loginvar2, Len(Loginvar2) - 9 + 1)
-                Loginvar2b = CLng(Loginvar2)
-                Loginvar2c = CUInt(Loginvar2b)
+                lockword1 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
+                If Len(lockword1) > 9 Then lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
+                word1 = CUInt(CLng(lockword1))
                 RXstring = Mid(RXstring, InStr(RXstring, ",") + 1)
-                Loginvar3 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
-                Loginvar3b = CLng(Loginvar3)
-                Loginvar3c = CUInt(Loginvar3b)
-                Call K_encipher(Loginvar3c, Loginvar2c, TxtLoginPassword.Text)
-                Loginvar1 = "AT$LOGIN=2," & Loginvar3c.ToString & "," & Loginvar2c.ToString & "," & TxtLoginUsername.Text
-                RXstring = askudp_string1(Loginvar1, "$LOGIN: ")
+                lockword2 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
+                word2 = CUInt(CLng(lockword2))
+                Call K_encipher(word2, word1, TxtLoginPassword.Text)
+                command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                RXstring = askudp_string1(command, "$LOGIN: ")
                 If (StrComp(Mid(RXstring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0) Then
                     LoginComplete = True
                 End If
@@ -97,20 +86,18 @@ Partial Public Class frmFullParameters
         '========================================================================CSD
         If RadioButtonCSD.Checked = True Then
 
-            RXstring = frmSam.ask_string1(Loginvar1, "$LOGIN: ")
+            RXstring = frmSam.ask_string1(command, "$LOGIN: ")
             If Len(RXstring) > 0 Then
-                Loginvar2 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
-                If Len(Loginvar2) > 9 Then Loginvar2 = Mid(Loginvar2, Len(Loginvar2) - 9 + 1)
-                Loginvar2b = CLng(Loginvar2)
-                Loginvar2c = CUInt(Loginvar2b)
+                lockword1 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
+                If Len(lockword1) > 9 Then lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
+                word1 = CUInt(CLng(lockword1))
                 RXstring = Mid(RXstring, InStr(RXstring, ",") + 1)
-                Loginvar3 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
-                Loginvar3b = CLng(Loginvar3)
-                Loginvar3c = CUInt(Loginvar3b)
-                Call K_encipher(Loginvar3c, Loginvar2c, TxtLoginPassword.Text)
+                lockword2 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
+                word2 = CUInt(CLng(lockword2))
+                Call K_encipher(word2, word1, TxtLoginPassword.Text)
 
-                Loginvar1 = "AT$LOGIN=2," & Loginvar3c.ToString & "," & Loginvar2c.ToString & "," & TxtLoginUsername.Text
-                RXstring = frmSam.ask_string1(Loginvar1, "$LOGIN: ")
+                command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
+                RXstring = frmSam.ask_string1(command, "$LOGIN: ")
                 If (StrComp(Mid(RXstring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0) Then
                     LoginComplete = True
                 End If
@@ -119,8 +106,8 @@ Partial Public Class frmFullParameters
         '=========================================================================COM
         If RadioButtonCOM.Checked = True Then
 
-            Loginvar1 = "AT$LOGIN=2," & TxtLoginUsername.Text & "," & TxtLoginPassword.Text
-            RXstring = frmSam.ask_string1(Loginvar1, "$LOGIN: SUCCESSFU")
+            command = "AT$LOGIN=2," & TxtLoginUsername.Text & "," & TxtLoginPassword.Text
+            RXstring = frmSam.ask_string1(command, "$LOGIN: SUCCESSFU")
             If Len(RXstring) > 0 Then
                 LoginComplete = True
             End If
@@ -133,7 +120,7 @@ Partial Public Class frmFullParameters
             '+CNMI=2,2
             '>AT$LOGIN=2,username,password
             delay1(1)
-            If send_sms(Loginvar1, TxtSam_Phoneno.Text) = True Then
+            If send_sms(command, TxtSam_Phoneno.Text) = True Then
                 timer100ms = 150  '15s timer for receiving reply
                 UARTInbuff = ""
                 LoginComplete = False
@@ -141,30 +128,28 @@ Partial Public Class frmFullParameters
             Do Until LoginComplete = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
                 If InStr(UARTInbuff, vbLf) <> 0 Then
-                    UDPString = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
-                    If StrComp(Mid(UDPString, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
-                        RXstring = Mid(UDPString, 9)
+                    If StrComp(Mid(line, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
+                        RXstring = Mid(line, 9)
                         If Len(RXstring) > 0 Then
-                            Loginvar2 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
-                            If Len(Loginvar2) > 9 Then Loginvar2 = Mid(Loginvar2, Len(Loginvar2) - 9 + 1)
-                            Loginvar2b = CLng(Loginvar2)
-                            Loginvar2c = CUInt(Loginvar2b)
+                            lockword1 = Mid(RXstring, 1, InStr(RXstring, ",") - 1)
+                            If Len(lockword1) > 9 Then lockword1 = Mid(lockword1, Len(lockword1) - 9 + 1)
+                            word1 = CUInt(CLng(lockword1))
                             RXstring = Mid(RXstring, InStr(RXstring, ",") + 1)
-                            Loginvar3 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
-                            Loginvar3b = CLng(Loginvar3)
-                            Loginvar3c = CUInt(Loginvar3b)
-                            Call K_encipher(Loginvar3c, Loginvar2c, TxtLoginPassword.Text)
-                            Loginvar1 = "AT$LOGIN=2," & Loginvar3c.ToString & "," & Loginvar2c.ToString & "," & TxtLoginUsername.Text
+                            lockword2 = Mid(RXstring, 1).TrimEnd(vbCr, vbLf)
+                            word2 = CUInt(CLng(lockword2))
+                            Call K_encipher(word2, word1, TxtLoginPassword.Text)
+                            command = "AT$LOGIN=2," & word2.ToString & "," & word1.ToString & "," & TxtLoginUsername.Text
                             '========================================================================================SMS Loop
-                            If send_sms(Loginvar1, TxtSam_Phoneno.Text) = True Then
+                            If send_sms(command, TxtSam_Phoneno.Text) = True Then
                                 Do Until LoginComplete = True Or timer100ms = 0 Or cancelform = True
                                     Application.DoEvents()
                                     If InStr(UARTInbuff, vbLf) <> 0 Then
-                                        UDPString = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                                        line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                                         UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
-                                        If StrComp(Mid(UDPString, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
-                                            RXstring = Mid(UDPString, 9)
+                                        If StrComp(Mid(line, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
+                                            RXstring = Mid(line, 9)
                                             If Len(RXstring) > 0 Then
                                                 If StrComp(Mid(RXstring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
                                                     LoginComplete = True
@@ -191,27 +176,19 @@ Partial Public Class frmFullParameters
         'AT$LOGIN=1,"Username","Password" -Set Login. Username,Password
         'AT$LOGIN=2 Login
 
-        Dim RecData(200) As Byte 'UDP Server Socket Receive Buffer
-
         Dim LoginComplete As Boolean
         Dim RXstring As String
-        Dim StrValue As String
-        Dim UDPString As String
-        Dim ks1 As String
-        Dim loginvar3 As String
-        Dim Loginvar4 As String
-        Dim loginvar5 As String
-        Dim Loginvar6 As String
+        Dim line As String
+        Dim LoginMode As String
+        Dim Password16 As String
+        Dim command As String
+        Dim hexstr As String
 
-        Dim loginvar7(16) As Byte
-        Dim Byte1 As Byte
-        Dim Byte2 As Byte
+        Dim CRCHigh As Byte
+        Dim CRCLow As Byte
         Dim StrLen1 As Byte
-        Dim Hex1 As String
-        Dim Hex2 As String
-        Dim bTen1 As Byte
-        Dim bOne1 As Byte
-        Dim i1 As Integer
+        Dim i As Byte
+        Dim crctemp As Integer
         Dim w1 As UInt32
         Dim x1 As UInt32
         Dim y1 As UInt32
@@ -238,71 +215,71 @@ Partial Public Class frmFullParameters
         'AT$LOGIN=0 - Disable Login
         'AT$LOGIN=1,"Username","Password" -Set Login. Username,Password
         'AT$LOGIN=2 Login
-        If ChkLogin.Checked = True Then loginvar3 = "1" Else loginvar3 = "0"
+        If ChkLogin.Checked = True Then LoginMode = "1" Else LoginMode = "0"
         If RadioButtonCOM.Checked = True Then
-            loginvar5 = "AT$LOGIN=" & loginvar3 & "," & TxtNewLoginUsername.Text & "," & TxtNewLoginPassword.Text
+            command = "AT$LOGIN=" & LoginMode & "," & TxtNewLoginUsername.Text & "," & TxtNewLoginPassword.Text
         Else
             StrLen1 = CByte(Len(TxtNewLoginPassword.Text))
             If StrLen1 >= 16 Then
-                Loginvar4 = Mid(TxtNewLoginPassword.Text, 1, 16)
+                Password16 = Mid(TxtNewLoginPassword.Text, 1, 16)
             Else
-                Loginvar4 = TxtNewLoginPassword.Text
+                Password16 = TxtNewLoginPassword.Text
                 StrLen1 = CByte(16 - StrLen1)
-                For bOne1 = 1 To StrLen1
-                    Loginvar4 = Loginvar4 & vbNullChar
+                For i = 1 To StrLen1
+                    Password16 = Password16 & vbNullChar
                 Next
             End If
-            i1 = CInt(CRC16B(Loginvar4))
-            Byte2 = CByte(i1 Mod 256)
-            Byte1 = CByte(i1 \ 256 Mod 256)
-            w1 = CUInt(Asc(Mid(Loginvar4, 1, 1)) * 16777216L + Asc(Mid(Loginvar4, 2, 1)) * 65536 + Asc(Mid(Loginvar4, 3, 1)) * 256 + Asc(Mid(Loginvar4, 4, 1)))
-            x1 = CUInt(Asc(Mid(Loginvar4, 5, 1)) * 16777216L + Asc(Mid(Loginvar4, 6, 1)) * 65536 + Asc(Mid(Loginvar4, 7, 1)) * 256 + Asc(Mid(Loginvar4, 8, 1)))
-            y1 = CUInt(Asc(Mid(Loginvar4, 9, 1)) * 16777216L + Asc(Mid(Loginvar4, 10, 1)) * 65536 + Asc(Mid(Loginvar4, 11, 1)) * 256 + Asc(Mid(Loginvar4, 12, 1)))
-            z1 = CUInt(Asc(Mid(Loginvar4, 13, 1)) * 16777216L + Asc(Mid(Loginvar4, 14, 1)) * 65536 + Asc(Mid(Loginvar4, 15, 1)) * 256 + Asc(Mid(Loginvar4, 16, 1)))
+            crctemp = CInt(CRC16B(Password16))
+            CRCLow = CByte(crctemp Mod 256)
+            CRCHigh = CByte(crctemp \ 256 Mod 256)
+            w1 = CUInt(Asc(Mid(Password16, 1, 1)) * 16777216L + Asc(Mid(Password16, 2, 1)) * 65536 + Asc(Mid(Password16, 3, 1)) * 256 + Asc(Mid(Password16, 4, 1)))
+            x1 = CUInt(Asc(Mid(Password16, 5, 1)) * 16777216L + Asc(Mid(Password16, 6, 1)) * 65536 + Asc(Mid(Password16, 7, 1)) * 256 + Asc(Mid(Password16, 8, 1)))
+            y1 = CUInt(Asc(Mid(Password16, 9, 1)) * 16777216L + Asc(Mid(Password16, 10, 1)) * 65536 + Asc(Mid(Password16, 11, 1)) * 256 + Asc(Mid(Password16, 12, 1)))
+            z1 = CUInt(Asc(Mid(Password16, 13, 1)) * 16777216L + Asc(Mid(Password16, 14, 1)) * 65536 + Asc(Mid(Password16, 15, 1)) * 256 + Asc(Mid(Password16, 16, 1)))
             Call K_encipher(w1, x1, TxtLoginPassword.Text)
             Call K_encipher(y1, z1, TxtLoginPassword.Text)
 
-            Loginvar6 = Hex(w1)
-            Do Until Len(loginvar6) >= 8
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(w1)
+            Do Until Len(hexstr) >= 8
+                hexstr = "0" & hexstr
             Loop
-            Loginvar4 = loginvar6
+            Password16 = hexstr
 
-            loginvar6 = Hex(x1)
-            Do Until Len(loginvar6) >= 8
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(x1)
+            Do Until Len(hexstr) >= 8
+                hexstr = "0" & hexstr
             Loop
-            Loginvar4 = Loginvar4 & loginvar6
+            Password16 = Password16 & hexstr
 
-            loginvar6 = Hex(y1)
-            Do Until Len(loginvar6) >= 8
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(y1)
+            Do Until Len(hexstr) >= 8
+                hexstr = "0" & hexstr
             Loop
-            Loginvar4 = Loginvar4 & loginvar6
+            Password16 = Password16 & hexstr
 
-            loginvar6 = Hex(z1)
-            Do Until Len(loginvar6) >= 8
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(z1)
+            Do Until Len(hexstr) >= 8
+                hexstr = "0" & hexstr
             Loop
-            Loginvar4 = Loginvar4 & loginvar6
+            Password16 = Password16 & hexstr
 
-            loginvar6 = Hex(Byte1)
-            Do Until Len(loginvar6) >= 2
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(CRCHigh)
+            Do Until Len(hexstr) >= 2
+                hexstr = "0" & hexstr
             Loop
-            Loginvar4 = Loginvar4 & loginvar6
+            Password16 = Password16 & hexstr
 
-            loginvar6 = Hex(Byte2)
-            Do Until Len(loginvar6) >= 2
-                loginvar6 = "0" & loginvar6
+            hexstr = Hex(CRCLow)
+            Do Until Len(hexstr) >= 2
+                hexstr = "0" & hexstr
             Loop
 
-            Loginvar4 = Loginvar4 & loginvar6 & "0000"
-            loginvar5 = "AT$LOGIN=" & loginvar3 & "," & TxtNewLoginUsername.Text & "," & Loginvar4
+            Password16 = Password16 & hexstr & "0000"
+            command = "AT$LOGIN=" & LoginMode & "," & TxtNewLoginUsername.Text & "," & Password16
         End If
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
-                RXstring = asktcp_string1(loginvar5, "$LOGIN: ")
+                RXstring = asktcp_string1(command, "$LOGIN: ")
                 If Len(RXstring) > 0 Then
                     If StrComp(Mid(RXstring, 1, 32), "Saved login settings to flash...", vbTextCompare) = 0 Then
                         TxtLoginPassword.Text = TxtNewLoginPassword.Text
@@ -320,7 +297,7 @@ Partial Public Class frmFullParameters
                 MsgBox("Invalid IP addresss", MsgBoxStyle.Exclamation, APP)
                 Exit Sub
             End If
-            RXstring = askudp_string1(loginvar5, "$LOGIN: ")
+            RXstring = askudp_string1(command, "$LOGIN: ")
             If Len(RXstring) > 0 Then
                 If StrComp(Mid(RXstring, 1, 32), "Saved login settings to flash...", vbTextCompare) = 0 Then
                     TxtLoginPassword.Text = TxtNewLoginPassword.Text
@@ -329,7 +306,7 @@ Partial Public Class frmFullParameters
         End If
         '========================================================================CSD/UART
         If RadioButtonCSD.Checked = True Or RadioButtonCOM.Checked = True Then
-            RXstring = frmSam.ask_string1(loginvar5, "$LOGIN: ")
+            RXstring = frmSam.ask_string1(command, "$LOGIN: ")
             If Len(RXstring) > 0 Then
                 If StrComp(Mid(RXstring, 1, 32), "Saved login settings to flash...", vbTextCompare) = 0 Then
                     TxtLoginPassword.Text = TxtNewLoginPassword.Text
@@ -343,7 +320,7 @@ Partial Public Class frmFullParameters
             '+CNMI=2,2
             '>AT$LOGIN=2,username,password
             delay1(1)
-            If send_sms(loginvar5, TxtSam_Phoneno.Text) = True Then
+            If send_sms(command, TxtSam_Phoneno.Text) = True Then
                 timer100ms = 150  '15s timer for receiving reply
                 UARTInbuff = ""
                 LoginComplete = False
@@ -351,10 +328,10 @@ Partial Public Class frmFullParameters
             Do Until LoginComplete = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
                 If InStr(UARTInbuff, vbLf) <> 0 Then
-                    UDPString = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
-                    If StrComp(Mid(UDPString, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
-                        RXstring = Mid(UDPString, 9)
+                    If StrComp(Mid(line, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
+                        RXstring = Mid(line, 9)
                         If StrComp(Mid(RXstring, 1, 32), "Saved login settings to flash...", vbTextCompare) = 0 Then
                             TxtLoginPassword.Text = TxtNewLoginPassword.Text
                             LoginComplete = True

@@ -11,8 +11,8 @@ Partial Public Class frmFullParameters
     ''' </summary>
     Private Sub parse_parameters(ByRef parameters As String)
 
-        Dim Thost As String
-        Dim PRX As String
+        Dim TcpMode As String
+        Dim SamMode As String
         Dim line As String
 
         ' The loop runs while timer100ms is nonzero. Only a +CMT: line restarts it here. SAMMODE,
@@ -57,11 +57,11 @@ Partial Public Class frmFullParameters
                     TxtSam_RTCPPort.Text = Mid(line, 11).TrimEnd(ControlChars.Cr, ControlChars.Lf)
                 End If
                 If StrComp(Mid(line, 1, 9), "TCPMODE: ", CompareMethod.Text) = 0 Then
-                    Thost = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                    If Thost = "0" Then
+                    TcpMode = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                    If TcpMode = "0" Then
                         RadioButtonTCPServer.Checked = True
                     End If
-                    If Thost = "1" Then
+                    If TcpMode = "1" Then
                         RadioButtonTCPClient.Checked = True
                     End If
                 End If
@@ -105,17 +105,17 @@ Partial Public Class frmFullParameters
                 End If
 
                 If StrComp(Mid(line, 1, 9), "SAMMODE: ", CompareMethod.Text) = 0 Then
-                    PRX = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                    If PRX = "0" Then
+                    SamMode = Mid(line, 10).TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                    If SamMode = "0" Then
                         RadioButtonModem.Checked = True
                     End If
-                    If PRX = "1" Then
+                    If SamMode = "1" Then
                         RadioButtonGPRS.Checked = True
                     End If
-                    If PRX = "2" Then
+                    If SamMode = "2" Then
                         RadioButtonGSM.Checked = True
                     End If
-                    If PRX = "3" Then
+                    If SamMode = "3" Then
                         RadioButtonLanvevo.Checked = True
                     End If
                     ' Ends the loop after this line. Lines still in the buffer, such as later keys
@@ -381,24 +381,24 @@ Partial Public Class frmFullParameters
     'convert 8 character hex format IP to dotted IP
     Private Function Hex8toDotIP(ByRef Hex8IP As String) As String
         ' Seven slots: four decimal octets with the three dots between them.
-        Dim fqdn(6) As String
-        Dim hex As String
+        Dim dotted(6) As String
+        Dim highdigit As String
 
-        hex = Mid(Hex8IP, 1, 1)
+        highdigit = Mid(Hex8IP, 1, 1)
         ' Each octet is high digit * 16 + low digit. Str puts a leading space before a positive
         ' number, and Trim removes it. An input shorter than 8 characters passes an empty string
         ' to ASCIIToHex, which throws.
-        fqdn(0) = Trim(Str((ASCIIToHex(hex) * 16) + ASCIIToHex(Mid(Hex8IP, 2, 1))))
-        fqdn(1) = "."
-        hex = Mid(Hex8IP, 3, 1)
-        fqdn(2) = Trim(Str((ASCIIToHex(hex) * 16) + ASCIIToHex(Mid(Hex8IP, 4, 1))))
-        fqdn(3) = "."
-        hex = Mid(Hex8IP, 5, 1)
-        fqdn(4) = Trim(Str((ASCIIToHex(hex) * 16) + ASCIIToHex(Mid(Hex8IP, 6, 1))))
-        fqdn(5) = "."
-        hex = Mid(Hex8IP, 7, 1)
-        fqdn(6) = Trim(Str((ASCIIToHex(hex) * 16) + ASCIIToHex(Mid(Hex8IP, 8, 1))))
-        Hex8toDotIP = fqdn(0) & fqdn(1) & fqdn(2) & fqdn(3) & fqdn(4) & fqdn(5) & fqdn(6)
+        dotted(0) = Trim(Str((ASCIIToHex(highdigit) * 16) + ASCIIToHex(Mid(Hex8IP, 2, 1))))
+        dotted(1) = "."
+        highdigit = Mid(Hex8IP, 3, 1)
+        dotted(2) = Trim(Str((ASCIIToHex(highdigit) * 16) + ASCIIToHex(Mid(Hex8IP, 4, 1))))
+        dotted(3) = "."
+        highdigit = Mid(Hex8IP, 5, 1)
+        dotted(4) = Trim(Str((ASCIIToHex(highdigit) * 16) + ASCIIToHex(Mid(Hex8IP, 6, 1))))
+        dotted(5) = "."
+        highdigit = Mid(Hex8IP, 7, 1)
+        dotted(6) = Trim(Str((ASCIIToHex(highdigit) * 16) + ASCIIToHex(Mid(Hex8IP, 8, 1))))
+        Hex8toDotIP = dotted(0) & dotted(1) & dotted(2) & dotted(3) & dotted(4) & dotted(5) & dotted(6)
 
     End Function
 

@@ -8,8 +8,8 @@ Partial Public Class frmFullParameters
         ' reads.
         On Error Resume Next
 
-        Dim ch_conv() As Byte
-        Dim wait_cmd As String
+        Dim bytesToSend() As Byte
+        Dim line As String
         Dim ValueString As String
         Dim conv_IP As Net.IPAddress
         Dim CMDString As String
@@ -21,7 +21,6 @@ Partial Public Class frmFullParameters
 
         'read parameters
 
-        wait_cmd = "$"
         CMDString = "AT$PARAMETERS?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -53,14 +52,14 @@ Partial Public Class frmFullParameters
                 Exit Sub
             End If
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             ' The receive is posted before SendTo so a reply that comes back at once already has a
             ' pending receive.
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -70,9 +69,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 80
 
@@ -119,22 +118,22 @@ Partial Public Class frmFullParameters
             ' InStr returns 0 while no LF has arrived; otherwise the line up to and including the
             ' LF is taken off the front of the buffer.
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 ' A "+CMT:" header means an SMS reply is arriving, so the wait is restarted at 200
                 ' to leave time for its text lines.
-                If StrComp(Mid(wait_cmd, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
+                If StrComp(Mid(line, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
                 ' parse_parameters gets what is left in the buffer after the header line, not the
                 ' header itself; the timer is not cleared here, so the loop keeps taking lines
                 ' until it runs out.
-                If StrComp(Mid(wait_cmd, 1, 12), "$PARAMETERS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 12), "$PARAMETERS:", CompareMethod.Text) = 0 Then
                     'parse console parameters
                     parse_parameters(UARTInbuff)
                 End If
                 ' Jumping to end_loop skips every remaining read; only the buttons are enabled
                 ' again.
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -142,14 +141,14 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 12), "$PARAMETERS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 12), "$PARAMETERS:", CompareMethod.Text) = 0 Then
                     'parse console parameters
                     parse_parameters(PSDInbuff)
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -164,7 +163,6 @@ Partial Public Class frmFullParameters
 
         'read DDNS
 
-        wait_cmd = "$"
         CMDString = "AT$DDNS?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -177,13 +175,13 @@ Partial Public Class frmFullParameters
         PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             ' Parses the text already checked, and resolved if needed, in the first step.
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -193,9 +191,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 80
 
@@ -222,14 +220,14 @@ Partial Public Class frmFullParameters
             Application.DoEvents()
 
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 6), "$DDNS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 6), "$DDNS:", CompareMethod.Text) = 0 Then
                     'parse DDNS parameters
                     parse_parameters(UARTInbuff)
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -237,14 +235,14 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 6), "$DDNS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 6), "$DDNS:", CompareMethod.Text) = 0 Then
                     'parse DDNS parameters
                     parse_parameters(PSDInbuff)
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -258,7 +256,6 @@ Partial Public Class frmFullParameters
 
         'read log sms
 
-        wait_cmd = "$"
         CMDString = "AT$LGSMS?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -270,12 +267,12 @@ Partial Public Class frmFullParameters
         PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -285,9 +282,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 80
 
@@ -327,17 +324,17 @@ Partial Public Class frmFullParameters
             Application.DoEvents()
 
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
-                If StrComp(Mid(wait_cmd, 1, 7), "$LGSMS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
+                If StrComp(Mid(line, 1, 7), "$LGSMS:", CompareMethod.Text) = 0 Then
 
                     'parse console parameters
                     parse_parameters(UARTInbuff)
 
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -345,14 +342,14 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 7), "$LGSMS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 7), "$LGSMS:", CompareMethod.Text) = 0 Then
                     'parse console parameters
                     parse_parameters(PSDInbuff)
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -365,7 +362,6 @@ Partial Public Class frmFullParameters
 
         'read modem log
 
-        wait_cmd = "$"
         CMDString = "AT$MODEMLOG?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -378,12 +374,12 @@ Partial Public Class frmFullParameters
         PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -393,9 +389,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 80
 
@@ -435,21 +431,21 @@ Partial Public Class frmFullParameters
             Application.DoEvents()
 
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
+                If StrComp(Mid(line, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then timer100ms = 200
                 ' The prefix includes the trailing space and is 11 characters, so character 12 is
                 ' the flag: "$MODEMLOG: 1" checks the box, "0" clears it, anything else leaves it
                 ' unchanged.
-                If StrComp(Mid(wait_cmd, 1, 11), "$MODEMLOG: ", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 11), "$MODEMLOG: ", CompareMethod.Text) = 0 Then
 
-                    If Mid(wait_cmd, 12, 1) = "0" Then ChkLogModem.Checked = False
-                    If Mid(wait_cmd, 12, 1) = "1" Then ChkLogModem.Checked = True
+                    If Mid(line, 12, 1) = "0" Then ChkLogModem.Checked = False
+                    If Mid(line, 12, 1) = "1" Then ChkLogModem.Checked = True
 
                     timer100ms = 0
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -457,17 +453,17 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 11), "$MODEMLOG: ", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 11), "$MODEMLOG: ", CompareMethod.Text) = 0 Then
 
-                    If Mid(wait_cmd, 12, 1) = "0" Then ChkLogModem.Checked = False
-                    If Mid(wait_cmd, 12, 1) = "1" Then ChkLogModem.Checked = True
+                    If Mid(line, 12, 1) = "0" Then ChkLogModem.Checked = False
+                    If Mid(line, 12, 1) = "1" Then ChkLogModem.Checked = True
 
                     timer100ms = 0
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -479,7 +475,6 @@ Partial Public Class frmFullParameters
         wait(500)
 
         'read allowed user
-        wait_cmd = "$"
         CMDString = "AT$ACCESS?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -492,12 +487,12 @@ Partial Public Class frmFullParameters
         PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -507,9 +502,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 80
 
@@ -532,15 +527,15 @@ Partial Public Class frmFullParameters
         Do While (timer100ms <> 0)
             Application.DoEvents()
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 8), "$ACCESS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 8), "$ACCESS:", CompareMethod.Text) = 0 Then
 
                     parse_parameters(UARTInbuff)
 
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -548,15 +543,15 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 8), "$ACCESS:", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 8), "$ACCESS:", CompareMethod.Text) = 0 Then
 
                     parse_parameters(PSDInbuff)
 
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     GoTo end_loop
                 End If
@@ -569,7 +564,6 @@ Partial Public Class frmFullParameters
 
         'read login
 
-        wait_cmd = "$"
         CMDString = "AT$LOGIN?"
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
@@ -582,12 +576,12 @@ Partial Public Class frmFullParameters
         PSDInbuff = ""
         If RadioButtonUDP.Checked = True Then
 
-            ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+            bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing) : UDPReceiving = True
-            UDPSocket.SendTo(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
+            UDPSocket.SendTo(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
 
@@ -597,9 +591,9 @@ Partial Public Class frmFullParameters
 
             If TCPClientSocket.Connected = True Then
 
-                ch_conv = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
+                bytesToSend = System.Text.Encoding.ASCII.GetBytes(CMDString & vbCrLf)
 
-                TCPClientSocket.Send(ch_conv, 0, ch_conv.Length, Net.Sockets.SocketFlags.None)
+                TCPClientSocket.Send(bytesToSend, 0, bytesToSend.Length, Net.Sockets.SocketFlags.None)
 
                 timer100ms = 50
 
@@ -624,27 +618,27 @@ Partial Public Class frmFullParameters
             Application.DoEvents()
 
             If InStr(UARTInbuff, vbLf) Then
-                wait_cmd = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
-                    If Mid(wait_cmd, 9, 1) = "0" Then ChkLogin.Checked = False
-                    If Mid(wait_cmd, 9, 1) = "1" Then ChkLogin.Checked = True
+                If StrComp(Mid(line, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                    If Mid(line, 9, 1) = "0" Then ChkLogin.Checked = False
+                    If Mid(line, 9, 1) = "1" Then ChkLogin.Checked = True
                     ' "$LOGIN: " is 8 characters, so character 9 is the enable flag and character
                     ' 10 the comma after it; from 11 on the line holds the username, a comma and
                     ' the password field, e.g. "$LOGIN: 1,admin,<32 characters>".
-                    wait_cmd = Mid(wait_cmd, 11)
-                    TxtNewLoginUsername.Text = Mid(wait_cmd, 1, InStr(wait_cmd, ",") - 1)
+                    line = Mid(line, 11)
+                    TxtNewLoginUsername.Text = Mid(line, 1, InStr(line, ",") - 1)
                     ' The username box is filled before the decrypt call because
                     ' Decrypt_String_Len16 takes TxtLoginUsername.Text as its third argument;
                     ' swapping these steps would decrypt with the previous username.
                     TxtLoginUsername.Text = TxtNewLoginUsername.Text
 
-                    wait_cmd = Mid(wait_cmd, InStr(wait_cmd, ",") + 1)
+                    line = Mid(line, InStr(line, ",") + 1)
 
                     ' The taken line still ends in its LF, and a CR if one was sent, so both are
                     ' trimmed before the length test.
-                    ValueString = Mid(wait_cmd, 1).TrimEnd(vbCr, vbLf)
+                    ValueString = Mid(line, 1).TrimEnd(vbCr, vbLf)
 
                     ' Only a 32-character field is decrypted; any other length leaves both
                     ' password boxes as they were.
@@ -658,10 +652,10 @@ Partial Public Class frmFullParameters
 
                     timer100ms = 0
                 End If
-                ' If the line was a $LOGIN reply, wait_cmd has already been cut down, so this only
+                ' If the line was a $LOGIN reply, line has already been cut down, so this only
                 ' matches a raw line. This is the last read, so Exit Do reaches end_loop the same
                 ' way the GoTo does in earlier steps.
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     Exit Do
 
@@ -671,21 +665,21 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) Then
 
-                wait_cmd = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 
-                If StrComp(Mid(wait_cmd, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
 
-                    If Mid(wait_cmd, 9, 1) = "0" Then ChkLogin.Checked = False
-                    If Mid(wait_cmd, 9, 1) = "1" Then ChkLogin.Checked = True
-                    wait_cmd = Mid(wait_cmd, 11)
-                    TxtNewLoginUsername.Text = Mid(wait_cmd, 1, InStr(wait_cmd, ",") - 1)
+                    If Mid(line, 9, 1) = "0" Then ChkLogin.Checked = False
+                    If Mid(line, 9, 1) = "1" Then ChkLogin.Checked = True
+                    line = Mid(line, 11)
+                    TxtNewLoginUsername.Text = Mid(line, 1, InStr(line, ",") - 1)
                     TxtLoginUsername.Text = TxtNewLoginUsername.Text
 
-                    wait_cmd = Mid(wait_cmd, InStr(wait_cmd, ",") + 1)
+                    line = Mid(line, InStr(line, ",") + 1)
 
-                    ValueString = Mid(wait_cmd, 1).TrimEnd(vbCr, vbLf)
+                    ValueString = Mid(line, 1).TrimEnd(vbCr, vbLf)
 
                     If Len(ValueString) = 32 Then
                         Dim password As String = ""
@@ -697,7 +691,7 @@ Partial Public Class frmFullParameters
 
                     timer100ms = 0
                 End If
-                If StrComp(Mid(wait_cmd, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                     timer100ms = 0
                     Exit Do
 

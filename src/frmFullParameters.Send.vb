@@ -14,10 +14,10 @@ Partial Public Class frmFullParameters
 	
 	Private Sub CmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSend.Click
 		
-		Dim tempstr2 As String
+		Dim line As String
 		
 		Dim txbuff As String
-		Dim recievedok As Boolean
+		Dim receivedok As Boolean
 		
 		' Disabled first so a second click cannot re-enter this handler while the DoEvents loops
 		' below run. An error (a closed port, a failed socket send) enables it again at SendError.
@@ -29,25 +29,23 @@ Partial Public Class frmFullParameters
 			
 			frmSam.SamSerialPort.Write(txbuff & vbCr)
 			
-			' Nothing here counts this down, so the loop ends only when another routine zeroes it
-			' or an OK line arrives. Going by the 150 = 15 seconds note below, 50 is about 5
-			' seconds.
+			' Timer1 counts this down every 100 ms, so 50 is about 5 seconds.
 			timer100ms = 50
 			UARTInbuff = ""
-			recievedok = False
-			Do While recievedok = False And timer100ms <> 0
+			receivedok = False
+			Do While receivedok = False And timer100ms <> 0
 				System.Windows.Forms.Application.DoEvents()
 				If InStr(UARTInbuff, vbLf) <> 0 Then
 					' Takes text up to and including the first LF and keeps the rest for the next
 					' pass. For example, "OK\r\nX" gives "OK\r\n" and leaves "X".
-					tempstr2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+					line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
 					UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 					
 					' Only the first two characters are compared, ignoring case, so "ok" or
 					' "OK,123" also count.
-					If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+					If StrComp(Mid(line, 1, 2), "OK", CompareMethod.Text) = 0 Then
 						
-						recievedok = True
+						receivedok = True
 					End If
 				End If
 			Loop 
@@ -78,16 +76,16 @@ Partial Public Class frmFullParameters
 			UDPSocket.SendTo(Sendbytes, 0, Sendbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50
-			recievedok = False
-			Do While recievedok = False And timer100ms <> 0
+			receivedok = False
+			Do While receivedok = False And timer100ms <> 0
 				System.Windows.Forms.Application.DoEvents()
 				If InStr(PSDInbuff, vbLf) <> 0 Then
-					tempstr2 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+					line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
 					PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 					
-					If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+					If StrComp(Mid(line, 1, 2), "OK", CompareMethod.Text) = 0 Then
 						
-						recievedok = True
+						receivedok = True
 					End If
 				End If
 			Loop 
@@ -104,17 +102,17 @@ Partial Public Class frmFullParameters
 				TCPClientSocket.Send(Sendbytes, 0, Sendbytes.Length, SocketFlags.None)
 				
 				timer100ms = 50
-				recievedok = False
-				Do While recievedok = False And timer100ms <> 0
+				receivedok = False
+				Do While receivedok = False And timer100ms <> 0
 					System.Windows.Forms.Application.DoEvents()
 					
 					If InStr(PSDInbuff, vbLf) <> 0 Then
-						tempstr2 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+						line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
 						PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 						
-						If StrComp(Mid(tempstr2, 1, 2), "OK", CompareMethod.Text) = 0 Then
+						If StrComp(Mid(line, 1, 2), "OK", CompareMethod.Text) = 0 Then
 							
-							recievedok = True
+							receivedok = True
 						End If
 					End If
 				Loop 
@@ -142,10 +140,10 @@ Partial Public Class frmFullParameters
 					System.Windows.Forms.Application.DoEvents()
 					
 					If InStr(UARTInbuff, vbLf) <> 0 Then
-						tempstr2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+						line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
 						UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 						
-						If StrComp(Mid(tempstr2, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then
+						If StrComp(Mid(line, 1, 5), "+CMT:", CompareMethod.Text) = 0 Then
 							
 							timer100ms = 0
 						End If
