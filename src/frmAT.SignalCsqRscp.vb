@@ -134,12 +134,12 @@ Partial Public Class frmAT
         ' value already held.
         On Error Resume Next
         Dim rcvstring As String
-        Dim Rline, RPSC, btoprocess, Searchline, Header As String
+        Dim BandStr, btoprocess, Searchline, FieldStr As String
         Dim idle As Boolean
         Dim cmdtoissue As String
         Dim PreviousMessage As String
         Dim readybyte As Byte()
-        Dim channel As Integer
+        Dim fieldstart As Integer
         Dim signallevel As Integer
         Dim UplinkChannel As Integer
         cmdtoissue = "AT#MONI=0;#MONI" & vbCrLf
@@ -201,7 +201,7 @@ Partial Public Class frmAT
                 ' parsed. The body begins with the network name, followed by the cell fields.
                 If StrComp(Mid(rcvstring, 1, 6), "#MONI:", CompareMethod.Text) = 0 And StrComp(Mid(rcvstring, 8, 3), "PSC", CompareMethod.Text) <> 0 Then
                     btoprocess = Mid(rcvstring, 8)
-                    Rline = ""
+                    BandStr = ""
                     If InStr(btoprocess, "PSC:") > 0 Then
                         ' This cuts the name just before its tag and drops the separating space.
                         ' In "NAME PSC:…", "PSC:" sits at 6, so Mid(…, 1, 4) gives "NAME".
@@ -225,48 +225,48 @@ Partial Public Class frmAT
                             NetworkLabel.Text = "Network: " & btoprocess
                         End If
                         'moni with only channel and rscp
-                        channel = InStr(rcvstring, "UARFCN:")
-                        If channel <> 0 Then
-                            RPSC = Mid(rcvstring, channel + 7)
-                            UplinkChannel = Val(Mid(RPSC, 1, InStr(RPSC, " ") - 1))
+                        fieldstart = InStr(rcvstring, "UARFCN:")
+                        If fieldstart <> 0 Then
+                            Searchline = Mid(rcvstring, fieldstart + 7)
+                            UplinkChannel = Val(Mid(Searchline, 1, InStr(Searchline, " ") - 1))
                             ' The code treats 65535 as no channel yet. It is shown as "Not ready"
                             ' unless a range below also matches.
                             If UplinkChannel = 65535 Then
-                                Rline = "Not ready"
+                                BandStr = "Not ready"
                             Else
                                 ' This is the fallback text when no band range matches. UARFCN
                                 ' 10700 gives " 2140", with Str adding a leading space. The range
                                 ' checks below replace it when they match.
-                                Rline = Str(UplinkChannel / 5)
+                                BandStr = Str(UplinkChannel / 5)
                             End If
-                            If UplinkChannel >= 2937 And UplinkChannel <= 3088 Then Rline = "3G 900MHz"
-                            If UplinkChannel >= 4357 And UplinkChannel <= 4458 Then Rline = "3G 850MHz"
-                            If UplinkChannel >= 10562 And UplinkChannel <= 10838 Then Rline = "3G 2100MHz"
-                            BandLabel.Text = "Band: " & Rline
+                            If UplinkChannel >= 2937 And UplinkChannel <= 3088 Then BandStr = "3G 900MHz"
+                            If UplinkChannel >= 4357 And UplinkChannel <= 4458 Then BandStr = "3G 850MHz"
+                            If UplinkChannel >= 10562 And UplinkChannel <= 10838 Then BandStr = "3G 2100MHz"
+                            BandLabel.Text = "Band: " & BandStr
                         End If
-                        Header = ""
-                        channel = InStr(rcvstring, "RSCP:")
-                        If channel <> 0 Then
-                            Searchline = Mid(rcvstring, channel + 5)
+                        FieldStr = ""
+                        fieldstart = InStr(rcvstring, "RSCP:")
+                        If fieldstart <> 0 Then
+                            Searchline = Mid(rcvstring, fieldstart + 5)
                             ' Reading from position 1 keeps the sign, so "-85 " is shown as
                             ' "-85dBm".
-                            Header = Mid(Searchline, 1, InStr(Searchline, " ") - 1) + "dBm"
-                            SignalLabel.Text = "RSCP Signal: " & Header
+                            FieldStr = Mid(Searchline, 1, InStr(Searchline, " ") - 1) + "dBm"
+                            SignalLabel.Text = "RSCP Signal: " & FieldStr
                             ' Reading from position 2 drops the leading minus sign, so "-85"
                             ' becomes 85. The gauge gets the magnitude, and Val stops at the
                             ' trailing space.
-                            Header = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
-                            signallevel = Val(Header)
+                            FieldStr = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
+                            signallevel = Val(FieldStr)
                             ' The horizontal scroll value is mirrored against 240, so a value of
                             ' 40 is passed as 200.
                             DrawRSCP(Me, signallevel, VScrollBar1.Value, 240 - HScrollBar1.Value)
                         End If
-                        Header = ""
-                        channel = InStr(rcvstring, "PWR:")
-                        If channel <> 0 Then
-                            Searchline = Mid(rcvstring, channel + 4)
-                            Header = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
-                            signallevel = Val(Header)
+                        FieldStr = ""
+                        fieldstart = InStr(rcvstring, "PWR:")
+                        If fieldstart <> 0 Then
+                            Searchline = Mid(rcvstring, fieldstart + 4)
+                            FieldStr = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
+                            signallevel = Val(FieldStr)
                             ' The "-" is added here because signallevel holds the magnitude
                             ' without its sign.
                             LblRSSI.Text = "RSSI: -" & signallevel.ToString & "dBm"
@@ -292,62 +292,62 @@ Partial Public Class frmAT
                         ' This clears the EcIo shown by an earlier 3G reply. It stays empty unless
                         ' this line carries an EcIo field.
                         SignalQualityLabel.Text = ""
-                        channel = InStr(rcvstring, "ARFCN:")
-                        If channel <> 0 Then
-                            RPSC = Mid(rcvstring, channel + 6)
-                            UplinkChannel = Val(Mid(RPSC, 1, InStr(RPSC, " ") - 1))
+                        fieldstart = InStr(rcvstring, "ARFCN:")
+                        If fieldstart <> 0 Then
+                            Searchline = Mid(rcvstring, fieldstart + 6)
+                            UplinkChannel = Val(Mid(Searchline, 1, InStr(Searchline, " ") - 1))
                             If UplinkChannel = 65535 Then
-                                Rline = "Not ready"
+                                BandStr = "Not ready"
                             Else
-                                Rline = Str(UplinkChannel / 5)
+                                BandStr = Str(UplinkChannel / 5)
                             End If
                             ' Only channels up to 1023 are mapped to a 2G band, with 512–885 as
                             ' 1800 MHz and the rest as 900 MHz. Higher values keep the
                             ' divided-by-5 text.
                             If UplinkChannel <= 1023 Then
                                 If (UplinkChannel >= 512 And UplinkChannel <= 885) Then
-                                    Rline = "2G 1800MHz"
+                                    BandStr = "2G 1800MHz"
                                 Else
-                                    Rline = "2G 900MHz"
+                                    BandStr = "2G 900MHz"
                                 End If
                             End If
-                            BandLabel.Text = "Band: " & Rline
+                            BandLabel.Text = "Band: " & BandStr
                         End If
-                        Header = ""
-                        channel = InStr(rcvstring, "PWR:")
-                        If channel <> 0 Then
-                            Searchline = Mid(rcvstring, channel + 4)
-                            Header = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
-                            SignalLabel.Text = "RSSI Signal: " & Header
-                            Header = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
-                            signallevel = Val(Header)
+                        FieldStr = ""
+                        fieldstart = InStr(rcvstring, "PWR:")
+                        If fieldstart <> 0 Then
+                            Searchline = Mid(rcvstring, fieldstart + 4)
+                            FieldStr = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
+                            SignalLabel.Text = "RSSI Signal: " & FieldStr
+                            FieldStr = Mid(Searchline, 2, InStr(Searchline, " ") - 1) 'signal level in dBm
+                            signallevel = Val(FieldStr)
                             LblRSSI.Text = "RSSI: -" & signallevel.ToString & "dBm"
                             DrawRSSI(Me, signallevel, VScrollBar1.Value, 240 - HScrollBar1.Value)
                         End If
                     End If
                     'this ones are for both 2G and 3G
-                    Header = ""
+                    FieldStr = ""
                     ' LAC, cell Id and EcIo are read from both 2G and 3G lines. Each value runs up
                     ' to the next space.
-                    channel = InStr(rcvstring, "LAC:")
-                    If channel <> 0 Then
-                        Searchline = Mid(rcvstring, channel + 4)
-                        Header = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
-                        LACLabel.Text = "LAC: " & Header
+                    fieldstart = InStr(rcvstring, "LAC:")
+                    If fieldstart <> 0 Then
+                        Searchline = Mid(rcvstring, fieldstart + 4)
+                        FieldStr = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
+                        LACLabel.Text = "LAC: " & FieldStr
                     End If
-                    Header = ""
-                    channel = InStr(rcvstring, "Id:")
-                    If channel <> 0 Then
-                        Searchline = Mid(rcvstring, channel + 3)
-                        Header = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
-                        CellIDLabel.Text = "Cell ID: " & Header
+                    FieldStr = ""
+                    fieldstart = InStr(rcvstring, "Id:")
+                    If fieldstart <> 0 Then
+                        Searchline = Mid(rcvstring, fieldstart + 3)
+                        FieldStr = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
+                        CellIDLabel.Text = "Cell ID: " & FieldStr
                     End If
-                    Header = ""
-                    channel = InStr(rcvstring, "EcIo:")
-                    If channel <> 0 Then
-                        Searchline = Mid(rcvstring, channel + 5)
-                        Header = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
-                        SignalQualityLabel.Text = "EcIo: " & Header
+                    FieldStr = ""
+                    fieldstart = InStr(rcvstring, "EcIo:")
+                    If fieldstart <> 0 Then
+                        Searchline = Mid(rcvstring, fieldstart + 5)
+                        FieldStr = Mid(Searchline, 1, InStr(Searchline, " ") - 1)
+                        SignalQualityLabel.Text = "EcIo: " & FieldStr
                     End If
                 End If
                 ' "OK" is checked after parsing, so it ends the wait.

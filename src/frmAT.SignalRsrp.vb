@@ -7,7 +7,7 @@ Partial Public Class frmAT
 
     Private Const READ_BUFFER_SIZE As Integer = 2000
 
-    Private c As Integer
+    Private ShownGeneration As Integer
 
     ''' <summary>
     ''' Sends AT#MONI and shows fields from each "#MONI:" reply line until a line starting "OK"
@@ -35,14 +35,14 @@ Partial Public Class frmAT
         Dim AccessTech As String
         Dim RscpStr As String
         Dim fieldstart As Integer
-        Dim TVal As Integer
+        Dim EarfcnVal As Integer
         Dim RxLevel As Integer
         Dim RSCP As Integer
         Dim strVal As String
         Dim IsOK As Boolean
         Dim ArfCHVal As Integer
         Dim RSRQStr As String
-        Dim GSMCellIDStr As String
+        Dim EcIoStr As String
 
         AT_Str = "AT#MONI=0;#MONI" + CR + LF
         If RadioButtonCOM.Checked = True Then
@@ -201,33 +201,33 @@ Partial Public Class frmAT
                         fieldstart = InStr(SBuf, "EARFCN:")
                         If fieldstart <> 0 Then
                             AT_Str = Mid(SBuf, fieldstart + 7)
-                            TVal = Val(Mid(AT_Str, 1, InStr(AT_Str, " ") - 1))
-                            If TVal = 65535 Then
+                            EarfcnVal = Val(Mid(AT_Str, 1, InStr(AT_Str, " ") - 1))
+                            If EarfcnVal = 65535 Then
                                 BandStr = "Not ready"
                             Else
-                                BandStr = Str(TVal / 5)
+                                BandStr = Str(EarfcnVal / 5)
                             End If
 
                             ' Same rule as the 3G branch: a listed EARFCN range replaces the /5
                             ' figure, e.g. 1500 gives AccessTechStr plus " 1800MHz". AccessTechStr
                             ' is not set in this method.
-                            If TVal >= 0 And TVal <= 599 Then
+                            If EarfcnVal >= 0 And EarfcnVal <= 599 Then
                                 BandStr = AccessTechStr + " " + "2100MHz"
                             End If
-                            If TVal >= 1200 And TVal <= 1949 Then
+                            If EarfcnVal >= 1200 And EarfcnVal <= 1949 Then
                                 BandStr = AccessTechStr + " " + "1800MHz"
                             End If
-                            If TVal >= 2400 And TVal <= 2649 Then
+                            If EarfcnVal >= 2400 And EarfcnVal <= 2649 Then
                                 BandStr = AccessTechStr + " " + "850MHz"
                             End If
-                            If TVal >= 2750 And TVal <= 3449 Then
+                            If EarfcnVal >= 2750 And EarfcnVal <= 3449 Then
                                 BandStr = AccessTechStr + " " + "2600MHz"
                             End If
-                            If TVal >= 3450 And TVal <= 3799 Then
+                            If EarfcnVal >= 3450 And EarfcnVal <= 3799 Then
                                 BandStr = AccessTechStr + " " + "900MHz"
                             End If
 
-                            If TVal >= 9210 And TVal <= 9659 Then
+                            If EarfcnVal >= 9210 And EarfcnVal <= 9659 Then
                                 BandStr = AccessTechStr + " " + "700MHz"
                             End If
                             BandLabel.Text = "Band: " + BandStr
@@ -287,13 +287,13 @@ Partial Public Class frmAT
                         CellIDLabel.Text = "Cell ID: " + CellIDStr
                     End If
 
-                    GSMCellIDStr = ""
+                    EcIoStr = ""
                     ' EcIo overwrites any RSRQ just put in SignalQualityLabel.
                     fieldstart = InStr(SBuf, "EcIo:")
                     If fieldstart <> 0 Then
                         AT_Str = Mid(SBuf, fieldstart + 5)
-                        GSMCellIDStr = Mid(AT_Str, 1, InStr(AT_Str, " ") - 1)
-                        SignalQualityLabel.Text = "EcIo: " + GSMCellIDStr
+                        EcIoStr = Mid(AT_Str, 1, InStr(AT_Str, " ") - 1)
+                        SignalQualityLabel.Text = "EcIo: " + EcIoStr
                     End If
                 End If
 
@@ -327,10 +327,8 @@ Partial Public Class frmAT
         Dim RSSIStr As String
         Dim AccessTech As String
         Dim RscpStr As String
-        Dim Val3 As String
-        Dim Val4 As String
-        Dim Val5 As String
-        Dim Val6 As String
+        Dim LACorPCID As String
+        Dim EcIoOrRSRP As String
         Dim fieldstart As Integer
         Dim arfcnVal As Integer
         Dim bandVal As Integer
@@ -338,7 +336,6 @@ Partial Public Class frmAT
         Dim strVal As String
         Dim IsOK As Boolean
         Dim Values() As String
-        Dim Operator3 As String
 
         ' Doubled quotes put a literal quote around servingcell in the command.
         AT_Str = "AT+QENG=""servingcell""" + CR + LF
@@ -398,12 +395,12 @@ Partial Public Class frmAT
 
                         BandStr = ""
                         If Values(2) = ControlChars.Quote & "WCDMA" & ControlChars.Quote Then
-                            ' c remembers the last technology shown, 3 for WCDMA and 4 for the LTE
-                            ' family. The form is repainted only when it changes, not on every
-                            ' reply.
-                            If c <> 3 Then
+                            ' ShownGeneration remembers the last technology shown, 3 for WCDMA and 4
+                            ' for the LTE family. The form is repainted only when it changes, not on
+                            ' every reply.
+                            If ShownGeneration <> 3 Then
                                 Me.Refresh()
-                                c = 3
+                                ShownGeneration = 3
                             End If
                             arfcnVal = Val(Values(7))
 
@@ -439,7 +436,6 @@ Partial Public Class frmAT
                             End If
 
                             NetworkLabel.Text = NetNameStr
-                            Operator3 = NetNameStr
 
                             ' No "Network: " prefix here, and with no Else, other codes leave the
                             ' bare name set just above.
@@ -460,24 +456,24 @@ Partial Public Class frmAT
                             ' WCDMA field map: 5 LAC, 6 cell ID, 10 RSCP, 11 EcIo. A short line
                             ' raises an index error, which is skipped, so those labels stay as
                             ' they were.
-                            Val3 = Values(5)
-                            Val4 = Values(6)
-                            Val5 = Values(10)
-                            Val6 = Values(11)
-                            LACLabel.Text = "LAC:  " + Val3
-                            CellIDLabel.Text = "Cell ID:  " + Val4
-                            SignalLabel.Text = "RSCP Signal:  " + Val5 + "dBm"
-                            SignalQualityLabel.Text = "EcIo: " + Val6
+                            LACorPCID = Values(5)
+                            CellIDStr = Values(6)
+                            RscpStr = Values(10)
+                            EcIoOrRSRP = Values(11)
+                            LACLabel.Text = "LAC:  " + LACorPCID
+                            CellIDLabel.Text = "Cell ID:  " + CellIDStr
+                            SignalLabel.Text = "RSCP Signal:  " + RscpStr + "dBm"
+                            SignalQualityLabel.Text = "EcIo: " + EcIoOrRSRP
 
                             ' Drops the sign, so "-85" becomes 85 for the meter.
-                            RSCP = Val(Mid(Val5, 2))
+                            RSCP = Val(Mid(RscpStr, 2))
                             DrawRSCP(Me, RSCP, VScrollBar1.Value, 240 - HScrollBar1.Value)
                         End If
                         ' LTE and the CAT-M and CAT-NB variants all use the same field layout.
                         If Values(2) = ControlChars.Quote & "LTE" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-M" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-M1" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-NB1" & ControlChars.Quote Or Values(2) = ControlChars.Quote & "CAT-NB" & ControlChars.Quote Then
-                            If c <> 4 Then
+                            If ShownGeneration <> 4 Then
                                 Me.Refresh()
-                                c = 4
+                                ShownGeneration = 4
                             End If
 
                             ' Values(2) still has its quotes, so the band text reads like "LTE"
@@ -521,7 +517,6 @@ Partial Public Class frmAT
                             End If
 
                             NetworkLabel.Text = NetNameStr
-                            Operator3 = NetNameStr
 
                             If roamstatus = 1 Then
                                 NetworkLabel.Text = NetNameStr + " - " + "Home Network"
@@ -540,15 +535,15 @@ Partial Public Class frmAT
 
                             ' LTE field map: 6 cell ID, 7 PCID (shown in LACLabel), 13 RSRP, 14
                             ' RSRQ, 15 RSSI.
-                            Val4 = Values(6)
-                            Val3 = Values(7)
-                            Val6 = Values(13) 'RSRP
-                            LACLabel.Text = "PCID:  " + Val3
-                            CellIDLabel.Text = "Cell ID:  " + Val4
-                            SignalLabel.Text = "RSRP Signal:  " + Val6 + "dBm"
+                            CellIDStr = Values(6)
+                            LACorPCID = Values(7)
+                            EcIoOrRSRP = Values(13) 'RSRP
+                            LACLabel.Text = "PCID:  " + LACorPCID
+                            CellIDLabel.Text = "Cell ID:  " + CellIDStr
+                            SignalLabel.Text = "RSRP Signal:  " + EcIoOrRSRP + "dBm"
                             SignalQualityLabel.Text = "RSRQ: " + Values(14)
 
-                            RSCP = Val(Mid(Val6, 2))
+                            RSCP = Val(Mid(EcIoOrRSRP, 2))
                             ' RSSI is shown with the modem's own sign, unlike the "#MONI" path,
                             ' which adds the minus itself.
                             LblRSSI.Text = "RSSI: " + Values(15) + "dBm"
