@@ -463,32 +463,32 @@ LogInError:
 
     Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
 
-        Dim asktemp, s As String, tn1 As Boolean
+        Dim asktemp, atline As String, atcomplete As Boolean
         Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
         'check for response back
         asktemp = ""
-        tn1 = False
+        atcomplete = False
         ' DoEvents lets receive callbacks and timers run while waiting. The loop ends on the
         ' matching prefix, an "OK" line, timer100ms reaching 0, or CancelSend.
-        While (tn1 = False) And (timer100ms <> 0) And (CancelSend = False)
+        While (atcomplete = False) And (timer100ms <> 0) And (CancelSend = False)
             Application.DoEvents()
             If InStr(PSDInbuff, vbLf, CompareMethod.Binary) Then
-                s = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
+                atline = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
                 PSDInbuff = Mid$(PSDInbuff, InStr(PSDInbuff, vbLf, CompareMethod.Binary) + 1)
                 ' The prefix match ignores case. The result is the text after the prefix up to CR,
                 ' or empty if only OK arrives or the wait times out.
-                If StrComp(Mid$(s, 1, Len(response)), response, CompareMethod.Text) = 0 Then
-                    s = Mid$(s, Len(response) + 1)
+                If StrComp(Mid$(atline, 1, Len(response)), response, CompareMethod.Text) = 0 Then
+                    atline = Mid$(atline, Len(response) + 1)
                     ' Lines are split on LF and must also contain CR. Otherwise Mid gets length -1
                     ' and throws.
-                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
-                    tn1 = True
+                    asktemp = Mid$(atline, 1, InStr(atline, vbCr, CompareMethod.Binary) - 1)
+                    atcomplete = True
                 End If
-                If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then
-                    tn1 = True
+                If StrComp(Mid$(atline, 1, 2), "OK", CompareMethod.Text) = 0 Then
+                    atcomplete = True
                 End If
 
             End If
@@ -498,30 +498,30 @@ LogInError:
     End Function
     Function asktcp_string2(ByVal atcommand As String, ByVal minimumlen As Integer) As String
 
-        Dim asktemp, s As String, tn1 As Boolean
+        Dim asktemp, atline As String, atcomplete As Boolean
         Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         PSDInbuff = ""
         TCPClientSocket.Send(datatosend, 0, datatosend.Length, SocketFlags.None)
         timer100ms = 100
         'check for response back
         asktemp = ""
-        tn1 = False
-        While (tn1 = False) And (timer100ms <> 0) And (CancelSend = False)
+        atcomplete = False
+        While (atcomplete = False) And (timer100ms <> 0) And (CancelSend = False)
             Application.DoEvents()
             If InStr(PSDInbuff, vbLf, CompareMethod.Binary) Then
-                s = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
+                atline = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
                 PSDInbuff = Mid$(PSDInbuff, InStr(PSDInbuff, vbLf, CompareMethod.Binary) + 1)
                 ' Every line of at least minimumlen characters overwrites asktemp, so the last one
                 ' before OK or ERROR wins. With minimumlen 3, "OK\r\n" (4 chars) itself becomes
                 ' "OK".
-                If Len(s) >= minimumlen Then
-                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
+                If Len(atline) >= minimumlen Then
+                    asktemp = Mid$(atline, 1, InStr(atline, vbCr, CompareMethod.Binary) - 1)
                 End If
-                If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then
-                    tn1 = True
+                If StrComp(Mid$(atline, 1, 2), "OK", CompareMethod.Text) = 0 Then
+                    atcomplete = True
                 End If
-                If StrComp(Mid$(s, 1, 5), "ERROR", CompareMethod.Text) = 0 Then
-                    tn1 = True
+                If StrComp(Mid$(atline, 1, 5), "ERROR", CompareMethod.Text) = 0 Then
+                    atcomplete = True
                 End If
 
             End If
@@ -532,7 +532,7 @@ LogInError:
 
     Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
 
-        Dim asktemp, s As String, tn1 As Boolean
+        Dim asktemp, atline As String, atcomplete As Boolean
         Dim datatosend() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         ' The endpoint is rebuilt from the text box on every call, so edits to the address take
         ' effect immediately.
@@ -545,19 +545,19 @@ LogInError:
         timer100ms = 100
         'check for response back
         asktemp = ""
-        tn1 = False
-        While (tn1 = False) And (timer100ms <> 0) And (CancelSend = False)
+        atcomplete = False
+        While (atcomplete = False) And (timer100ms <> 0) And (CancelSend = False)
             Application.DoEvents()
             If InStr(PSDInbuff, vbLf, CompareMethod.Binary) Then
-                s = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
+                atline = Mid$(PSDInbuff, 1, InStr(PSDInbuff, vbLf, CompareMethod.Binary))
                 PSDInbuff = Mid$(PSDInbuff, InStr(PSDInbuff, vbLf, CompareMethod.Binary) + 1)
-                If StrComp(Mid$(s, 1, Len(response)), response, CompareMethod.Text) = 0 Then
-                    s = Mid$(s, Len(response) + 1)
-                    asktemp = Mid$(s, 1, InStr(s, vbCr, CompareMethod.Binary) - 1)
-                    tn1 = True
+                If StrComp(Mid$(atline, 1, Len(response)), response, CompareMethod.Text) = 0 Then
+                    atline = Mid$(atline, Len(response) + 1)
+                    asktemp = Mid$(atline, 1, InStr(atline, vbCr, CompareMethod.Binary) - 1)
+                    atcomplete = True
                 End If
-                If StrComp(Mid$(s, 1, 2), "OK", CompareMethod.Text) = 0 Then
-                    tn1 = True
+                If StrComp(Mid$(atline, 1, 2), "OK", CompareMethod.Text) = 0 Then
+                    atcomplete = True
                 End If
             End If
         End While

@@ -92,11 +92,11 @@ Partial Public Class frmAT
         Dim loopexit As Boolean
 
         Dim line As String
-        Dim fs As String = txtSend.Text
+        Dim txbuff As String = txtSend.Text
         ' CSD and COM both go out through the same serial port.
         If RadioButtonCSD.Checked Or RadioButtonCOM.Checked Then
 
-            frmSam.SamSerialPort.Write(fs & vbCr)
+            frmSam.SamSerialPort.Write(txbuff & vbCr)
 
             timer100ms = 50
             UARTInbuff = ""
@@ -125,7 +125,7 @@ Partial Public Class frmAT
                 Exit Sub
             End If
             Dim askbuffer As Byte()
-            askbuffer = System.Text.Encoding.ASCII.GetBytes(fs & vbCr)
+            askbuffer = System.Text.Encoding.ASCII.GetBytes(txbuff & vbCr)
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             If Not UDPReceiving Then UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing) : UDPReceiving = True
             PSDInbuff = ""
@@ -149,7 +149,7 @@ Partial Public Class frmAT
             ' A send is made only over an existing connection. This handler never opens one.
             If TCPClientSocket.Connected Then
                 Dim WRBuffer As Byte()
-                WRBuffer = System.Text.Encoding.ASCII.GetBytes(fs & vbCrLf)
+                WRBuffer = System.Text.Encoding.ASCII.GetBytes(txbuff & vbCrLf)
                 PSDInbuff = ""
                 TCPClientSocket.Send(WRBuffer, 0, WRBuffer.Length, SocketFlags.None)
 
@@ -173,7 +173,7 @@ Partial Public Class frmAT
             frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCrLf)
             delay1(1)
 
-            If send_sms(fs, TxtSam_Phoneno.Text) Then
+            If send_sms(txbuff, TxtSam_Phoneno.Text) Then
 
                 timer100ms = 150
                 UARTInbuff = ""

@@ -748,7 +748,7 @@ Public Class frmDota
             ' loop before it runs.
             Timeremaining = CLng(((Timeelapsed * (lenfile - Progress)) / Progress))
 
-            TxtRemain.Text = CStr((Timeremaining \ 60).ToString("0")) & ":" & CStr((Timeremaining Mod 60).ToString("00"))
+            TxtRemain.Text = (Timeremaining \ 60).ToString("0") & ":" & (Timeremaining Mod 60).ToString("00")
 
             ' A failed block is reported only when the user did not cancel. Either way CancelSend
             ' ends up True, which skips the install step.

@@ -289,7 +289,7 @@ CmdDisconnectTCPErr:
             If Not System.Net.IPAddress.TryParse(ipword, parsedAddress) Then
                 'resolve hostname
                 TxtSam_IP.Text = resolvehostname(TxtSam_IP.Text)
-            Else : End If
+            End If
 
             If Len(TxtSam_IP.Text) < 7 Then
                 MsgBox("Invalid IP addresss", vbExclamation)

@@ -63,9 +63,9 @@ Partial Public Class frmPoll
             Console.WriteLine("Data available: {0} ", NumberBytes)
             ' Only the bytes actually received are decoded, as ASCII. Receives are capped at
             ' READ_BUFFER_SIZE (2000) even though the array holds 2001 bytes.
-            Dim tempstring As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, NumberBytes)
+            Dim message As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, NumberBytes)
 
-            RaiseEvent LineReceived(tempstring)
+            RaiseEvent LineReceived(message)
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
 
@@ -332,7 +332,7 @@ Partial Public Class frmPoll
     End Sub
     Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim cmdstr As String
-        Dim tempstr1 As String
+        Dim line As String
         askudp_string1 = ""
         cmdstr = atcommand & vbCrLf
         Dim SendBuf As Byte() = System.Text.Encoding.ASCII.GetBytes(cmdstr)
@@ -349,7 +349,7 @@ Partial Public Class frmPoll
         ' Timer1 ticks at the default 100 ms interval and counts this down, so 30 gives roughly 3
         ' seconds before the call gives up.
         timer100ms = 30
-        tempstr1 = ""
+        line = ""
         Dim timout As Boolean = False
         ' DoEvents has to run inside the wait. It lets Timer1 tick, lets the Invoke from the
         ' socket thread complete, and lets a Stop click set CancelDetect. Without it the loop
@@ -357,19 +357,19 @@ Partial Public Class frmPoll
         While Not timout
             Application.DoEvents()
             If InStr(PSDInbuff, vbCr) Then
-                tempstr1 = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                line = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                 ' Only a line starting with the expected prefix counts. For a line +QENG:
                 ' "servingcell","NOCONN","LTE",...<CR><LF>, the prefix is stripped and the result
                 ' is "NOCONN","LTE",... up to the CR.
-                If StrComp(Mid(tempstr1, 1, Len(response)), response, vbTextCompare) = 0 Then
-                    tempstr1 = Mid(tempstr1, Len(response) + 1)
-                    askudp_string1 = Mid(tempstr1, 1, InStr(tempstr1, vbCr) - 1)
+                If StrComp(Mid(line, 1, Len(response)), response, vbTextCompare) = 0 Then
+                    line = Mid(line, Len(response) + 1)
+                    askudp_string1 = Mid(line, 1, InStr(line, vbCr) - 1)
                     Return askudp_string1
                 End If
                 ' An OK line before the matching line means the modem answered without the
                 ' expected data. The function then returns an empty string, the same as a timeout.
-                If StrComp(Mid(tempstr1, 1, 2), "OK", vbTextCompare) = 0 Then
+                If StrComp(Mid(line, 1, 2), "OK", vbTextCompare) = 0 Then
                     Return askudp_string1
                 End If
             End If

@@ -137,7 +137,7 @@ Module module1
         Dim CRCLoopExc As Int64
         Dim inLen As Int64
         Dim I As Int64
-        Dim Temp As Int32
+        Dim Bit As Int32
 
         inLen = Len(Buffer)
 
@@ -145,13 +145,13 @@ Module module1
             CRCLoopExc = Asc(Mid(Buffer, I, 1)) * 256  ' have to wait til after crc is used to shift the next byte left
 
             CRC = CRC Xor CRCLoopExc
-            For Temp = 0 To 7
+            For Bit = 0 To 7
                 If (CRC And &H8000) Then
                     CRC = ((CRC * 2) Xor &H1021) And &HFFFF
                 Else
                     CRC = (CRC * 2) And &HFFFF
                 End If
-            Next Temp
+            Next Bit
         Next I
 
         CRC16A = CRC And &HFFFF
@@ -161,7 +161,7 @@ Module module1
         Dim CRCLoopExc As Int64
         Dim inLen As Int64
         Dim I As Int64
-        Dim Temp As Int32
+        Dim Bit As Int32
 
         CRC = &HFFFF
         inLen = Len(Buffer)
@@ -170,27 +170,27 @@ Module module1
             CRCLoopExc = Asc(Mid(Buffer, I, 1))   ' have to wait til after crc is used to shift the next byte left
 
             CRC = CRC Xor CRCLoopExc
-            For Temp = 0 To 7
+            For Bit = 0 To 7
                 If (CRC And 1) Then
                     CRC = ((CRC \ 2) Xor &H8408) And &HFFFF
                 Else
                     CRC = (CRC \ 2) And &HFFFF
                 End If
-            Next Temp
+            Next Bit
         Next I
         CRC16B = CRC Xor &HFFFF
     End Function
     Public Function Checksum(ByRef Buffer As String) As Byte
 
         Dim I As Integer
-        Dim Temp As Integer
+        Dim Sum As Integer
 
         Checksum = 0
         For I = 1 To Len(Buffer)
-            Temp = Temp + Asc(Mid(Buffer, I, 1))
-            Temp = Temp Mod 256
+            Sum = Sum + Asc(Mid(Buffer, I, 1))
+            Sum = Sum Mod 256
         Next I
-        Checksum = Temp Mod 256
+        Checksum = Sum Mod 256
     End Function
 
     Public Function GetLocalIP() As Net.IPAddress
