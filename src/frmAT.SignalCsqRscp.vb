@@ -137,7 +137,6 @@ Partial Public Class frmAT
         Dim BandStr, btoprocess, Searchline, FieldStr As String
         Dim idle As Boolean
         Dim cmdtoissue As String
-        Dim PreviousMessage As String
         Dim readybyte As Byte()
         Dim fieldstart As Integer
         Dim signallevel As Integer
@@ -150,7 +149,6 @@ Partial Public Class frmAT
             ' 30 ticks of 100 ms give a 3-second wait.
             timer100ms = 30
             UARTInbuff = ""
-            PreviousMessage = "SERIAL"
         End If
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
@@ -160,7 +158,6 @@ Partial Public Class frmAT
                 PSDInbuff = ""
                 TCPClientSocket.Send(readybyte, 0, readybyte.Length, SocketFlags.None)
                 timer100ms = 50 '5 seconds timeout
-                PreviousMessage = "TCP"
             End If
         End If
         If RadioButtonUDP.Checked = True Then
@@ -180,7 +177,6 @@ Partial Public Class frmAT
                        SocketFlags.None, _
                        RemoteUDPEndPoint)
             timer100ms = 50 '5 seconds timeout
-            PreviousMessage = "UDP"
         End If
         idle = False
         ' The loop handles one complete line per pass, taking serial data before network data. It

@@ -21,24 +21,17 @@ Partial Public Class frmAT
         On Error Resume Next
         Dim SBuf As String
         Dim AT_Str As String
-        Dim CmdStr As String
-        Dim port As Integer
         Dim NetNameStr As String
         Dim BandStr As String
-        Dim BandNo As String
         Dim CellIDStr As String
         Dim LACStr As String
         Dim TACStr As String
-        Dim PCIStr As String
         Dim ArfChStr As String
-        Dim RSSIStr As String
-        Dim AccessTech As String
         Dim RscpStr As String
         Dim fieldstart As Integer
         Dim EarfcnVal As Integer
         Dim RxLevel As Integer
         Dim RSCP As Integer
-        Dim strVal As String
         Dim IsOK As Boolean
         Dim ArfCHVal As Integer
         Dim RSRQStr As String
@@ -51,7 +44,6 @@ Partial Public Class frmAT
             ' The wait count for serial is 30, while TCP and UDP get 50.
             timer100ms = 30
             UARTInbuff = ""
-            CmdStr = "SERIAL"
         End If
 
         If RadioButtonTCP.Checked = True Then
@@ -63,7 +55,6 @@ Partial Public Class frmAT
                 PSDInbuff = ""
                 TCPClientSocket.Send(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None)
                 timer100ms = 50
-                CmdStr = "TCP"
             End If
         End If
 
@@ -78,7 +69,6 @@ Partial Public Class frmAT
             PSDInbuff = ""
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
-            CmdStr = "UDP"
         End If
 
         IsOK = False
@@ -315,25 +305,15 @@ Partial Public Class frmAT
 
         Dim SBuf As String
         Dim AT_Str As String
-        Dim CmdStr As String
         Dim NetNameStr As String
         Dim BandStr As String
-        Dim BandNo As String
         Dim CellIDStr As String
-        Dim LACStr As String
-        Dim TACStr As String
-        Dim PCIStr As String
-        Dim ArfChStr As String
-        Dim RSSIStr As String
-        Dim AccessTech As String
         Dim RscpStr As String
         Dim LACorPCID As String
         Dim EcIoOrRSRP As String
-        Dim fieldstart As Integer
         Dim arfcnVal As Integer
         Dim bandVal As Integer
         Dim RSCP As Integer
-        Dim strVal As String
         Dim IsOK As Boolean
         Dim Values() As String
 
@@ -344,7 +324,6 @@ Partial Public Class frmAT
             frmSam.SamSerialPort.Write(AT_Str)
             timer100ms = 30
             UARTInbuff = ""
-            CmdStr = "SERIAL"
         End If
 
         If RadioButtonTCP.Checked = True Then
@@ -353,7 +332,6 @@ Partial Public Class frmAT
                 PSDInbuff = ""
                 TCPClientSocket.Send(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None)
                 timer100ms = 50
-                CmdStr = "TCP"
             End If
         End If
 
@@ -367,7 +345,6 @@ Partial Public Class frmAT
             'here we send the command
             UDPSocket.SendTo(LBuf, 0, LBuf.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
-            CmdStr = "UDP"
         End If
 
         IsOK = False

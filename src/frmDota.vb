@@ -678,7 +678,6 @@ Public Class frmDota
         Dim filenum As Integer
         Dim ret As Integer
         Dim lenfile, lenxmit As Integer
-        Dim tempFileAddr As Integer
 
         On Error Resume Next
         CancelSend = False
@@ -708,7 +707,6 @@ Public Class frmDota
 
         Dim Timeelapsed As Long
         Dim Timeremaining As Long
-        Dim Value As Long
 
         Dim blockno As Byte
         blockno = 1

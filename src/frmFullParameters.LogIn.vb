@@ -345,7 +345,6 @@ Partial Public Class frmFullParameters
 
     Private Sub Decrypt_String_Len16(ByRef enstring, ByRef string16, ByRef passkey)
         'OUtput from SAM EEPROM is the original encrypted string into AES, therefore simply decrypt it without appending of 0000
-        Dim Data16(16) As Byte 'Inputbytes 1-16 of a string
         Dim ByteX As Byte 'ASCII value from 0 (Hex 30( to F (Hex 46)
         Dim ByteY As Byte
         Dim ByteArray0(16) As Byte 'A 16 byte array for holding data to be encipher or to be deciphered.
@@ -353,14 +352,9 @@ Partial Public Class frmFullParameters
         Dim MyNumber As UInt32
         Dim KeyNumberA As UInt32
         Dim KeyNumberB As UInt32
-        Dim DataX As UInt32
-        Dim DataY As UInt32 'Used in K_Encipher
         Dim MyNumberL As UInt32
-        Dim MyNumberH As UInt32
         Dim KeyNumberAL As UInt32
         Dim KeyNumberBL As UInt32
-        Dim KeyNumberAH As UInt32
-        Dim KeyNumberBH As UInt32
 
         On Error Resume Next
 

@@ -163,9 +163,8 @@ Partial Public Class frmPoll
                 PollStatusStrip.Text = "No response from " + TxtSamIP.Text
                 Exit Sub
             End If
-            Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
+            Dim dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
             Dim dbrsrprscp, dbrsqreico, dbrssi As Integer
-            dbcellinfo = ""
             dbnetcarrier = ""
             dbRAT = ""
             dbband = ""
@@ -429,7 +428,7 @@ Partial Public Class frmPoll
         Dim rowcount, retrycount As Integer
 
         Dim reply As String
-        Dim dbcellinfo, dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
+        Dim dbnetcarrier, dbRAT, dbband, dbcellid, dbPCID As String
 
         Dim fields() As String
         Dim dbrsrprscp, dbrsqreico, dbrssi As Integer
@@ -518,7 +517,6 @@ Partial Public Class frmPoll
 
 
                     End While
-                    dbcellinfo = ""
                     dbnetcarrier = ""
                     dbRAT = ""
                     dbband = ""
